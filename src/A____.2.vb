@@ -216,7 +216,7 @@ Partial Public Class A_メイン
             m_objIco2 = My.Resources._03_48_5
 
             sLinkPATH = GetリンクファイルPath
-            sMemoPATH = Me.GetMメモファイルPath(False)
+            sMemoPATH = Me.GetメモファイルPath(False)
 
             'グリッドプロパティ設定
             FDGV_Link.RowHeadersVisible = False '選択ヘッダーを非表示

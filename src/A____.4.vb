@@ -20,23 +20,6 @@ Partial Public Class A_メイン
     'INI情報クラス
 #End Region
 
-#Region "API／INIファイル読書"
-    'INIファイル書き込み
-    Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" _
-              (ByVal lpAppName As String, _
-           ByVal lpKeyName As String, _
-           ByVal lpString As String, _
-           ByVal lpFileName As String) As Integer
-
-    'INIファイル読み込み
-    Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" _
-               (ByVal lpAppName As String, _
-                ByVal lpKeyName As String, _
-        ByVal lpDefault As String, _
-        ByVal lpReturnedString As StringBuilder, _
-        ByVal nSize As Integer, _
-        ByVal lpFileName As String) As Integer
-#End Region
 
 #Region "INI管理関数"
     'INI読込
@@ -307,6 +290,17 @@ ErrPrc:
         MsgBox(strErr, vbOKOnly, Me.Text)
         Exit Function
     End Function
+    'INI初期化
+    ''' <summary>
+    ''' 空のINIファイル（初回起動時）へ構造体の既定値を書込
+    ''' </summary>
+    ''' <param name="IniFileName">iniファイルフルパス</param>
+    ''' <param name="sINI情報">既定値の構造体</param>
+    Private Sub INIファイルの初期化(ByVal IniFileName As String, ByVal sINI情報 As INI情報)
+        If New System.IO.FileInfo(IniFileName).Length = 0 Then
+            INIファイル書込(IniFileName, sINI情報)
+        End If
+    End Sub
 #End Region
 
 #Region "DLL利用関数"

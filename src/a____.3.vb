@@ -347,7 +347,7 @@ lbl_Err:
             Exit Function
         End If
 
-        strFile = CStr(Me(False))
+        strFile = CStr(GetメモファイルPath(False))
         Dim strData As String = ""
         ' An empty path also skips writing and returns True.
         If strFile <> "" Then

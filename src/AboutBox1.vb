@@ -1,0 +1,12 @@
+Public Class AboutBox1
+
+    Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.FL_タイトル.Text = My.Application.Info.Title
+        Me.FL_バージョン.Text = "バージョン " & GetVersion()
+    End Sub
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' メモ入力欄（FT_MEMO）のテキストボックス
+''' </summary>
+Public Class UText
+    Inherits System.Windows.Forms.TextBox
+End Class
