@@ -223,9 +223,6 @@ Partial Public Class A_メイン
             FDGV_Link.ColumnHeadersVisible = False ' 列ヘッダーの非表示
 
             FDGV_Link.BorderStyle = BorderStyle.None
-            ' Column 2 fills the rest of the grid width. The extra 1 pixel keeps a horizontal
-            ' scrollbar from appearing.
-            FDGV_Link.Columns(2).Width = FDGV_Link.Width - FDGV_Link.Columns(1).Width - 1
 
             'コントロール設定
             gErr = False
@@ -250,6 +247,9 @@ Partial Public Class A_メイン
 
 
             初期設定()
+            ' Column 2 fills the rest of the grid width. The extra 1 pixel keeps a horizontal
+            ' scrollbar from appearing.
+            FDGV_Link.Columns(2).Width = FDGV_Link.Width - FDGV_Link.Columns(1).Width - 1
             ホットキー設定(gINI情報)
             'リンク一覧読み込み処理
 

@@ -199,7 +199,7 @@ Partial Public Class A_メイン
                     If Item.Length = 1 Then
                         '文字長さ１なら、新旧変換ファイル仮判定
                         If Row = 0 Then
-                            FCB_リンク一覧.Items.Add(Item(0))
+                            FCB_リンク一覧.Items(0) = Item(0)
                             FCB_リンク一覧.Text = Item(0)
                             ComboInd = 0
                         End If
@@ -212,7 +212,7 @@ Partial Public Class A_メイン
                         ' and pads shorter rows with Nothing so they still load.
                         ReDim Preserve Item(8)
                         If Row = 0 Then
-                            FCB_リンク一覧.Items.Add(Item(0))
+                            FCB_リンク一覧.Items(0) = Item(0)
                             FCB_リンク一覧.Text = Item(0)
                             ComboInd = 0
                         End If

@@ -24,6 +24,7 @@ Public Class B_リンク情報
         Me.G使用 = True
         ' OK hides the form instead of closing it, so the caller can still read Gリンク. G使用 tells
         ' the caller whether the edits were accepted; Cancel and Escape leave it False.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
 

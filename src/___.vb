@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 Partial Public Class A_メイン
     Inherits System.Windows.Forms.Form
 
-    Private gStart As Boolean = True
+    Private gStart As Boolean
 
     Private g変更M As Boolean         'メモ全体を変更したか？
     Private g変更L As Boolean         'リンク一覧を変更したか？

@@ -11,6 +11,7 @@ Public Class StartTest
         Assert.Equal(" ランチャ [Alt + X] ", f.TSSL_ホットキー説明L.Text)
         f.Size = New Size(500, 400)
         f.FCH_折返し.Checked = True
+        f.TabControl1.SelectedIndex = 1
         Quit(f)
 
         Dim ini = File.ReadAllText(SettingFile("AsLinkMemo.ini"))
@@ -19,6 +20,7 @@ Public Class StartTest
 
         f = Start()
         Assert.Equal(New Size(500, 400), f.Size)
+        Assert.Equal(1, f.TabControl1.SelectedIndex)
         Assert.True(f.FCH_折返し.Checked)
         Assert.True(f.FT_MEMO.WordWrap)
     End Sub
