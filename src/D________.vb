@@ -132,6 +132,7 @@ Public Class D_コンボ設定更新
             g処理区分 = 4
             gIOコンボIndex = dfrm.gIOコンボIndex
         Else
+            DialogResult = dfrm.DialogResult
             g処理区分 = 0
         End If
         dfrm.Close()

@@ -479,9 +479,10 @@ L1:
                         FCB_Mリンク一覧.Items(Idx2) = e_text
                         gCMB編集中 = False
                     Case 3
-                        FDGV_Link.Rows.Clear()
                         メモの退避(Idx2)
+                        gCMB編集中 = True
                         FCB_Mリンク一覧.Items.RemoveAt(Idx2)
+                        gCMB編集中 = False
 
                         If リンク削除時再設定(Idx2, 1) = False Then
                             FT_MEMO.Text = ""

@@ -62,6 +62,7 @@ Public MustInherit Class ProgramTest
         Dim queue As New Queue(Of Action(Of Form))(handlers)
         Dim seen As New HashSet(Of Form)
         Dim unexpected As New List(Of String)
+        Dim failures As New List(Of Exception)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -69,7 +70,15 @@ Public MustInherit Class ProgramTest
                                        seen.Add(f)
                                        If queue.Count > 0 Then
                                            Dim handler = queue.Dequeue()
-                                           f.BeginInvoke(Sub() handler(f))
+                                           f.BeginInvoke(Sub()
+                                                             Try
+                                                                 Activate(f)
+                                                                 handler(f)
+                                                             Catch ex As Exception
+                                                                 failures.Add(ex)
+                                                                 f.Close()
+                                                             End Try
+                                                         End Sub)
                                        Else
                                            unexpected.Add(f.Text & ": " & MessageOf(f))
                                            f.BeginInvoke(Sub() f.Close())
@@ -85,6 +94,7 @@ Public MustInherit Class ProgramTest
             t.Stop()
             t.Dispose()
         End Try
+        If failures.Count > 0 Then Throw failures(0)
         Assert.Empty(unexpected)
         Assert.True(queue.Count = 0, queue.Count & " expected dialog(s) did not open")
     End Sub
@@ -95,6 +105,59 @@ Public MustInherit Class ProgramTest
                    If messagePart IsNot Nothing Then Assert.Contains(messagePart, MessageOf(f))
                    f.Controls.Cast(Of Control)().OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
                End Sub
+    End Function
+
+    ''' <summary>
+    ''' The activation a window manager gives a window that opens (Mono raises Activated only
+    ''' from WM_ACTIVATE, and the test display has no window manager).
+    ''' </summary>
+    Protected Shared Sub Activate(f As Form)
+        Dim m = Message.Create(f.Handle, &H6, New IntPtr(1), IntPtr.Zero)
+        GetType(Form).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {m})
+    End Sub
+
+    ''' <summary>The page/group dialog D_コンボ設定更新: 新規 (New), 修正 (Rename) or 削除 (Delete), then OK.</summary>
+    Protected Shared Function ComboEdit(mode As String, Optional name As String = Nothing) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim d = DirectCast(f, D_コンボ設定更新)
+                   Select Case mode
+                       Case "新規" : d.FRB_コンボ新規.Checked = True
+                       Case "修正" : d.FRB_コンボ修正.Checked = True
+                       Case "削除" : d.FRB_コンボ削除.Checked = True
+                   End Select
+                   If name IsNot Nothing Then d.FT_コンボ名.Text = name
+                   d.OK_Button.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>D_コンボ設定更新: 修正, then 順番... (the reorder dialog opens next)</summary>
+    Protected Shared Function ComboOrder() As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim d = DirectCast(f, D_コンボ設定更新)
+                   d.FRB_コンボ修正.Checked = True
+                   d.FBU_順番変更.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>The reorder dialog D_コンボ設定: selects a row, moves it with ▲ or ▼, then OK.</summary>
+    Protected Shared Function MoveRow(row As Integer, up As Boolean) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim d = DirectCast(f, D_コンボ設定)
+                   d.DGV_コンボ内容.CurrentCell = d.DGV_コンボ内容.Rows(row).Cells("名称")
+                   d.DGV_コンボ内容.Rows(row).Selected = True
+                   If up Then d.FBU_グリッド上.PerformClick() Else d.FBU_グリッド下.PerformClick()
+                   d.OK_Button.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>A new memo page through its dialog, with the text typed into it</summary>
+    Protected Shared Sub AddPage(f As A_メイン, name As String, text As String)
+        WithDialogs(Sub() f.FBU_Mリンク一覧制御.PerformClick(), ComboEdit("新規", name))
+        f.FT_MEMO.Text = text
+    End Sub
+
+    Protected Shared Function Names(combo As ComboBox) As String()
+        Return combo.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToArray()
     End Function
 
     ''' <summary>The text of Mono's message box form</summary>
