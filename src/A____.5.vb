@@ -74,11 +74,11 @@ Partial Public Class A_メイン
                 dt確認日時 = DateAdd(DateInterval.Day, -i曜日, Now)
             Case 3 '毎月日付の時
                 ' The combo index is zero-based, so index 9 means the 10th. Before the 10th, the
-                ' 10th of the previous month is used.
+                ' 10th of the previous month is used; a day that month lacks rolls into this one.
                 If Now.Day >= SJ_コンボ選択 + 1 Then
                     dt確認日時 = CDate(Now.Year & "/" & Now.Month & "/" & SJ_コンボ選択 + 1)
                 Else
-                    dt確認日時 = CDate(DateAdd(DateInterval.Month, -1, Now).Year & "/" & DateAdd(DateInterval.Month, -1, Now).Month & "/" & SJ_コンボ選択 + 1)
+                    dt確認日時 = DateSerial(DateAdd(DateInterval.Month, -1, Now).Year, DateAdd(DateInterval.Month, -1, Now).Month, SJ_コンボ選択 + 1)
                 End If
             Case 4 'なんて呼ぶの？
                 ' Index 0 falls due on the 5th, 15th and 25th. Index 1 falls due on the 1st and
