@@ -32,8 +32,7 @@ Public Class MemoTest
 
     <Fact>
     Public Sub TheMemoFileMarksLineBreaksAndTabs()
-        Directory.CreateDirectory(SettingDir)
-        File.WriteAllText(SettingFile("AsLinkMemoM.dat"), "p" & vbTab & "a&#x0D;&#x0A;&#x09;b" & vbCrLf)
+        WriteSetting("AsLinkMemoM.dat", "p" & vbTab & "a&#x0D;&#x0A;&#x09;b")
         Dim f = Start()
         Assert.Equal("a" & vbCrLf & vbTab & "b", f.FT_MEMO.Text)
         f.FT_MEMO.Text = "c" & vbTab & "d" & vbCrLf & "e"
@@ -43,8 +42,7 @@ Public Class MemoTest
 
     <Fact>
     Public Sub DeleteAndReorderKeepTextsWithTheirPagesAndLeaveTheLinks()
-        Directory.CreateDirectory(SettingDir)
-        File.WriteAllText(SettingFile("AsLinkMemoL.dat"), "G" & vbCrLf & "G" & vbTab & "T" & vbTab & "/tmp" & vbTab & vbTab & "0" & vbTab & "0" & vbTab & vbTab & "0" & vbTab & "1" & vbTab & vbCrLf)
+        WriteSetting("AsLinkMemoL.dat", "G", LinkRow("G", "T", "/tmp"))
         Dim f = Start()
         AddPage(f, "A", "text A")
         AddPage(f, "B", "text B")

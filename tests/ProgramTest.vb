@@ -42,6 +42,13 @@ Public MustInherit Class ProgramTest
         Return f
     End Function
 
+    ''' <summary>Starts on the launcher tab (its status label clicked)</summary>
+    Protected Function StartLauncher() As A_メイン
+        Dim f = Start()
+        f.TSSL_ホットキー説明L.PerformClick()
+        Return f
+    End Function
+
     ''' <summary>終了 from the tray menu</summary>
     Protected Sub Quit(f As A_メイン, ParamArray answers As Action(Of Form)())
         WithDialogs(Sub() f.終了ToolStripMenuItem.PerformClick(), answers)
@@ -154,6 +161,29 @@ Public MustInherit Class ProgramTest
     Protected Shared Sub AddPage(f As A_メイン, name As String, text As String)
         WithDialogs(Sub() f.FBU_Mリンク一覧制御.PerformClick(), ComboEdit("新規", name))
         f.FT_MEMO.Text = text
+    End Sub
+
+    ''' <summary>The link dialog B_リンク情報: fills what is given, then OK.</summary>
+    Protected Shared Function LinkDialog(title As String, link As String, Optional description As String = Nothing, Optional kind As Integer = -1) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim d = DirectCast(f, B_リンク情報)
+                   d.FT_タイトル.Text = title
+                   d.FT_リンク.Text = link
+                   If description IsNot Nothing Then d.FT_説明.Text = description
+                   If kind >= 0 Then d.CB_リンク区分.SelectedIndex = kind
+                   d.FBU_OK.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>A link file row: group, title, link, description, kind, schedule kind, date, day, checked</summary>
+    Protected Shared Function LinkRow(group As String, title As String, link As String, Optional kind As Integer = 0,
+                                      Optional schedule As Integer = 0, Optional day As String = "", Optional choice As Integer = 0, Optional checked As Integer = 1) As String
+        Return String.Join(vbTab, {group, title, link, "", CStr(kind), CStr(schedule), day, CStr(choice), CStr(checked), ""})
+    End Function
+
+    Protected Sub WriteSetting(name As String, ParamArray lines As String())
+        Directory.CreateDirectory(SettingDir)
+        File.WriteAllText(SettingFile(name), String.Join(vbCrLf, lines) & vbCrLf)
     End Sub
 
     Protected Shared Function Names(combo As ComboBox) As String()
