@@ -353,6 +353,7 @@ Partial Public Class A_メイン
                 End If
             Next
             gCMB編集中 = False
+            If Num = 0 Then FCB_Mリンク一覧.Items.Add("")
             If Num = 0 OrElse (Num = 1 AndAlso gメモ(0) = "") Then
                 gOrgメモ数 = 0
             Else

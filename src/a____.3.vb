@@ -367,12 +367,12 @@ lbl_Err:
             Next
 
             strChk = Replace(strData, vbTab, "")
-            strChk = Replace(strData, vbCr, "")
-            strChk = Replace(strData, vbCrLf, "")
-            strChk = Replace(strData, vbNullChar, "")
-            strChk = Replace(strData, vbVerticalTab, "")
-            strChk = Replace(strData, " ", "")
-            strChk = Replace(strData, "　", "")
+            strChk = Replace(strChk, vbCr, "")
+            strChk = Replace(strChk, vbCrLf, "")
+            strChk = Replace(strChk, vbNullChar, "")
+            strChk = Replace(strChk, vbVerticalTab, "")
+            strChk = Replace(strChk, " ", "")
+            strChk = Replace(strChk, "　", "")
 
             ' Asks before overwriting with an empty memo set, unless there were no memos to begin
             ' with.

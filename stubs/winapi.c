@@ -21,9 +21,21 @@
 
 typedef struct { const char *p; size_t n; } span;
 
+/* a Windows path: "\\" separates folders as "/" does */
+static FILE *open_file(const char *path, const char *mode)
+{
+    char *native = strdup(path), *c;
+    FILE *f;
+    for (c = native; *c; c++)
+        if (*c == '\\') *c = '/';
+    f = fopen(native, mode);
+    free(native);
+    return f;
+}
+
 static char *read_file(const char *path, size_t *len)
 {
-    FILE *f = fopen(path, "rb");
+    FILE *f = open_file(path, "rb");
     char *buf;
     long size;
     *len = 0;
@@ -163,7 +175,7 @@ int WritePrivateProfileString(const char *app, const char *key, const char *valu
         put_line(&o, key, "=", value);
     }
     free(text);
-    f = fopen(file, "wb");
+    f = open_file(file, "wb");
     if (!f) { free(o.p); return 0; }
     if (o.n) fwrite(o.p, 1, o.n, f);
     fclose(f);
