@@ -541,6 +541,7 @@ Partial Public Class A_メイン
 
             Num2 = gリンク情報.Length - 1
             For Num1 = 0 To Num2
+                If gリンク情報(Num1).NAME = "" Then Continue For
                 If Num1 > 0 Then
                     InputStr = InputStr & vbCrLf
                 End If
