@@ -55,6 +55,15 @@ Public MustInherit Class ProgramTest
         Pump()
     End Sub
 
+    ''' <summary>Waits (up to 5 s) for what the window manager does in its own time</summary>
+    Protected Shared Sub WaitFor(condition As Func(Of Boolean))
+        For i As Integer = 1 To 100
+            Pump()
+            If condition() Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
     Protected Shared Sub Pump(Optional times As Integer = 5)
         For i As Integer = 1 To times
             Application.DoEvents()
