@@ -875,9 +875,9 @@ ErrorHandler:
 
             request.Method = System.Net.WebRequestMethods.Ftp.GetDateTimestamp
             response = CType(request.GetResponse(), System.Net.FtpWebResponse)
-            ' The timestamp is returned in UTC, so convert it before comparing with local file
-            ' times.
-            oFTPDate = response.LastModified.ToUniversalTime()
+            ' The timestamp is returned in UTC, so convert it to local time before comparing
+            ' with local file times.
+            oFTPDate = response.LastModified.ToLocalTime()
 
             Console.WriteLine("{0}: {1}", response.StatusCode, response.StatusDescription)
 
