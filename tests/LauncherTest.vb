@@ -78,6 +78,9 @@ Public Class LauncherTest
         Raise(f.FDGV_Link, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Assert.Equal("one" & vbCrLf & "two", f.FT_リンク説明.Text)
         Assert.Equal(ColorTranslator.FromOle(&HFFF0FF), row.Cells(1).Style.BackColor)
+        Dim cell = f.FDGV_Link.GetCellDisplayRectangle(1, 0, False)
+        Raise(f.FDGV_Link, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, cell.X + 2, cell.Y + 2, 0))
+        Assert.Equal("one" & vbCrLf & "two", row.Cells(1).ToolTipText)
     End Sub
 
     <Fact>

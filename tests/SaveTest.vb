@@ -33,6 +33,25 @@ Public Class SaveTest
     End Sub
 
     <Fact>
+    Public Sub TheSettingsSaveRefusesWhileStorageSettingsOnScreenDiffer()
+        Dim f = Start()
+        AddPage(f, "P", "text")
+        WithDialogs(Sub() f.FBU_設定1.PerformClick(),
+                    Sub(d)
+                        Dim settings = DirectCast(d, C_設定)
+                        settings.FCH_バックアップ_月ごと.Checked = True
+                        settings.FBU_保存.PerformClick()
+                        Assert.False(File.Exists(SettingFile("AsLinkMemoM.dat")))
+                        settings.FCH_バックアップ_月ごと.Checked = False
+                        settings.FBU_保存.PerformClick()
+                        settings.Cancel_Button.PerformClick()
+                    End Sub,
+                    Press("OK", "保存に関連する設定内容に変更された項目があります。"))
+        Assert.Equal("P" & vbTab & "text" & vbCrLf, Read("AsLinkMemoM.dat"))
+        Assert.False(f.TSSL_ホットキー説明M.Font.Bold)
+    End Sub
+
+    <Fact>
     Public Sub BackupsHoldTheFileBeforeTheSaveAndTheFirstSaveOfTheDay()
         WriteSetting("AsLinkMemoL.dat", "G", LinkRow("G", "a", "/tmp"))
         Dim before = Read("AsLinkMemoL.dat")
