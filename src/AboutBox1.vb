@@ -5,8 +5,4 @@ Public Class AboutBox1
         Me.FL_バージョン.Text = "バージョン " & GetVersion()
     End Sub
 
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Me.Close()
-    End Sub
-
 End Class

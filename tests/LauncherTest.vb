@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports AsLinkMemo
 
 Public Class LauncherTest
@@ -38,11 +37,6 @@ Public Class LauncherTest
 
     Private Shared Sub SelectRow(f As A_メイン, row As Integer)
         f.FDGV_Link.CurrentCell = f.FDGV_Link.Rows(row).Cells(1)
-    End Sub
-
-    ''' <summary>Raises a grid event the way the grid does (its protected On... method)</summary>
-    Private Shared Sub Raise(grid As DataGridView, method As String, args As EventArgs)
-        GetType(DataGridView).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(grid, {args})
     End Sub
 
     <Fact>
@@ -119,7 +113,7 @@ Public Class LauncherTest
         Dim f = StartLauncher()
         Dim press = Sub(c As Control, key As Keys)
                         c.Focus()
-                        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
+                        Raise(c, "OnKeyDown", New KeyEventArgs(key))
                     End Sub
         f.FCB_リンク一覧.SelectedIndex = 1
         press(f.FCB_リンク一覧, Keys.PageUp)

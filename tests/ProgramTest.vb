@@ -128,8 +128,12 @@ Public MustInherit Class ProgramTest
     ''' from WM_ACTIVATE, and the test display has no window manager).
     ''' </summary>
     Protected Shared Sub Activate(f As Form)
-        Dim m = Message.Create(f.Handle, &H6, New IntPtr(1), IntPtr.Zero)
-        GetType(Form).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {m})
+        Raise(f, "WndProc", Message.Create(f.Handle, &H6, New IntPtr(1), IntPtr.Zero))
+    End Sub
+
+    ''' <summary>Raises an event the way the control itself does: its protected On... method (or WndProc)</summary>
+    Protected Shared Sub Raise(target As Object, method As String, ParamArray args As Object())
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Sub
 
     ''' <summary>The page/group dialog D_コンボ設定更新: 新規 (New), 修正 (Rename) or 削除 (Delete), then OK.</summary>

@@ -170,7 +170,7 @@ Public Class SaveTest
         AddPage(f, "P", "text")
         Assert.True(f.Timer1.Enabled)
         Dim waited = GetType(A_メイン).GetField("gdt待機時間", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim tick = Sub() GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Timer1, {EventArgs.Empty})
+        Dim tick = Sub() Raise(f.Timer1, "OnTick", EventArgs.Empty)
         WithDialogs(tick)
         Assert.False(File.Exists(SettingFile("AsLinkMemoM.dat")))
         waited.SetValue(f, Date.Now.AddMinutes(-1))

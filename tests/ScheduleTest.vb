@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports AsLinkMemo
 
 Public Class ScheduleTest
@@ -38,7 +37,7 @@ Public Class ScheduleTest
         Assert.Equal(Color.MistyRose, f.TSSL_ホットキー説明L.BackColor)
 
         f.FDGV_Link.CurrentCell = f.FDGV_Link.Rows(1).Cells(1)
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.FDGV_Link, {New DataGridViewCellEventArgs(1, 1)})
+        Raise(f.FDGV_Link, "OnCellClick", New DataGridViewCellEventArgs(1, 1))
         Assert.Empty(Unchecked(f))
         Assert.NotEqual(Color.MistyRose, f.FCB_リンク一覧.BackColor)
         Assert.NotEqual(Color.MistyRose, f.TSSL_ホットキー説明L.BackColor)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports AsLinkMemo
 
 Public Class SearchTest
@@ -24,7 +23,7 @@ Public Class SearchTest
     End Function
 
     Private Shared Sub DoubleClick(s As E_検索, row As Integer)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.DataGridView1, New Object() {New DataGridViewCellEventArgs(1, row)})
+        Raise(s.DataGridView1, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, row))
     End Sub
 
     <Fact>

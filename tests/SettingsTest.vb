@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports Microsoft.Win32
 Imports AsLinkMemo
 
@@ -13,7 +12,7 @@ Public Class SettingsTest
 
     ''' <summary>A key pressed in a text box of the dialog</summary>
     Private Shared Sub PressKey(box As Control, key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
+        Raise(box, "OnKeyDown", New KeyEventArgs(key))
     End Sub
 
     <Fact>

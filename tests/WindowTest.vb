@@ -12,7 +12,7 @@ Public Class WindowTest
     ''' <summary>WM_HOTKEY as Windows sends it for a registered hotkey</summary>
     Private Shared Sub Hotkey(f As A_メイン, idField As String)
         Dim m = Message.Create(f.Handle, &H312, New IntPtr(Field(Of Short)(f, idField)), IntPtr.Zero)
-        WithDialogs(Sub() GetType(A_メイン).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {m}))
+        WithDialogs(Sub() Raise(f, "WndProc", m))
         Pump()
     End Sub
 
@@ -39,7 +39,7 @@ Public Class WindowTest
         WaitHidden(f)
         Assert.False(f.IsDisposed)
         Dim icon = Field(Of NotifyIcon)(f, "_m_objNotifyIcon")
-        GetType(NotifyIcon).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(icon, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Raise(icon, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         WaitFor(Function() f.Visible)
         Assert.True(f.Visible)
         Assert.Equal(FormWindowState.Normal, f.WindowState)
