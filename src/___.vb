@@ -496,6 +496,8 @@ L1:
                             FCB_Mリンク一覧.Items.Add("")
                         End If
 
+                        ' The deleted page is gone: nothing is put back into its slot on the switch below.
+                        gCmbMIndex = -1
                         FCB_Mリンク一覧.SelectedIndex = 0
                 End Select
             Case 4

@@ -69,6 +69,18 @@ Public Class MemoTest
     End Sub
 
     <Fact>
+    Public Sub DeletingTheLastPageLeavesTheOthersToSave()
+        WriteSetting("AsLinkMemoM.dat", "P1" & vbTab & "one", "P2" & vbTab & "two")
+        Dim f = Start()
+        f.FCB_Mリンク一覧.SelectedIndex = 1
+        WithDialogs(Sub() f.FBU_Mリンク一覧制御.PerformClick(), ComboEdit("削除"))
+        Assert.Equal("one", f.FT_MEMO.Text)
+        f.FT_MEMO.Text = "one more"
+        WithDialogs(Sub() f.保存ToolStripMenuItem.PerformClick())
+        Assert.Equal("P1" & vbTab & "one more" & vbCrLf, File.ReadAllText(SettingFile("AsLinkMemoM.dat")))
+    End Sub
+
+    <Fact>
     Public Sub AnEmptyOrTakenPageNameIsRefused()
         Dim f = Start()
         AddPage(f, "A", "")
