@@ -11,7 +11,7 @@ Public Class _Cリンク情報
     Public SJ_RB選択 As Integer     'E_SJ_RB_SELECT
     Public SJ_日付 As String
     Public SJ_コンボ選択 As Integer
-    Public SJ_確認済 As Boolean
+    Public SJ_確認済 As Boolean = True   '空の項目は確認済（スケジュール残にならない）
 End Class
 
 'スケジュール種別（スケジュール確認のSJ_RB選択）

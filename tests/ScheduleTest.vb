@@ -58,6 +58,16 @@ Public Class ScheduleTest
     End Sub
 
     <Fact>
+    Public Sub GroupsWithoutLinksFlagNothing()
+        Dim f = StartLauncher()
+        For Each name In {"A", "B", "C"}
+            WithDialogs(Sub() f.FBU_リンク一覧制御.PerformClick(), ComboEdit("新規", name))
+        Next
+        Assert.NotEqual(Color.MistyRose, f.FCB_リンク一覧.BackColor)
+        Assert.NotEqual(Color.MistyRose, f.TSSL_ホットキー説明L.BackColor)
+    End Sub
+
+    <Fact>
     Public Sub TurningSchedulesOffClearsThem()
         WriteSchedules(Date.Today.AddDays(-40))
         Dim f = StartLauncher()
