@@ -25,10 +25,12 @@ Partial Public Class A_メイン
         End Get
     End Property
     ''' <summary>
-    ''' Also typed Object for lack of an As clause; callers receive gメモ as Object.
+    ''' Also typed Object for lack of an As clause; callers receive gメモ as Object. The shown
+    ''' page's text is stored first, so the list holds what the memo box shows.
     ''' </summary>
     Public ReadOnly Property getメモList
         Get
+            メモの退避(gCmbMIndex)
             Return gメモ
         End Get
     End Property

@@ -45,6 +45,19 @@ Public Class SearchTest
     End Sub
 
     <Fact>
+    Public Sub AllPagesSearchReadsWhatIsTypedOnTheCurrentPage()
+        Dim f = Start()
+        AddPage(f, "p1", "kiwi")
+        AddPage(f, "p2", "apple")
+        f.FT_MEMO.Text = "XXXX apple"
+        Dim s = OpenSearch(f)
+        Search(s, "apple", True)
+        Assert.Equal({"p2 1 6 6 5"}, Hits(s))
+        DoubleClick(s, 0)
+        Assert.Equal("apple", f.FT_MEMO.SelectedText)
+    End Sub
+
+    <Fact>
     Public Sub PositionsCountEarlierLinesAndTheRegexRulesHold()
         Dim f = Start()
         AddPage(f, "p", "ab" & vbCrLf & "cd" & vbCrLf & "xcdx")
