@@ -523,6 +523,7 @@ Partial Public Class A_メイン
         If e.KeyCode = Keys.Enter Then
             プロセス実行()
             e.Handled = True
+            If FDGV_Link.SelectedRows.Count = 0 Then Exit Sub
             index = FDGV_Link.SelectedRows(0).Index
             ' Column 8 is set only on the first launch of a row. Later launches do not mark the
             ' list as changed again.

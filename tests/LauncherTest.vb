@@ -79,13 +79,16 @@ Public Class LauncherTest
 
     <Fact>
     Public Sub ADoubleClickOrEnterHandsTheLinkToTheSystem()
-        WriteSetting("AsLinkMemoL.dat", "G", LinkRow("G", "web", "http://example.com/a#b"), LinkRow("G", "dir", "/tmp"))
+        WriteSetting("AsLinkMemoL.dat", "G", "E", LinkRow("G", "web", "http://example.com/a#b"), LinkRow("G", "dir", "/tmp"))
         Dim f = StartLauncher()
         SelectRow(f, 0)
         WithDialogs(Sub() Raise(f.FDGV_Link, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)))
         SelectRow(f, 1)
         WithDialogs(Sub() Raise(f.FDGV_Link, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
         Assert.Equal({"http://example.com/a#b", "/tmp"}, WaitOpened(2))
+        f.FCB_リンク一覧.SelectedIndex = 1
+        WithDialogs(Sub() Raise(f.FDGV_Link, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
+        Assert.Equal(0, f.FDGV_Link.RowCount)
     End Sub
 
     <Fact>
