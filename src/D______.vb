@@ -89,8 +89,8 @@ Public Class D_コンボ設定
                 SF = False
             End If
 
-            ' A combo whose only entry is empty is shown as an empty grid.
-            If (int_MAx = 1) And (cmbData.Items(0) = "") Then
+            ' A combo with no entry, or whose only entry is empty, is shown as an empty grid.
+            If (int_MAx = 1) And (cmbData.Items.Count = 0 OrElse cmbData.Items(0) = "") Then
                 SF = False
             End If
 

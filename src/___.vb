@@ -158,24 +158,23 @@ Partial Public Class A_メイン
 
                     zIDX = -1
                     ' gOコンボ順 holds, for each new group position, the old group index as a string.
-                    ' An empty entry means that group is gone. A link whose group is gone gets Num
-                    ' -1 and is dropped below. Otherwise Num becomes the new position, e.g. order
+                    ' A group with no entry is gone. A link whose group is gone gets Num -1 and is
+                    ' dropped below. Otherwise Num becomes the new position, e.g. order
                     ' {"2","0","1"} moves links with Num 0 to Num 1.
                     For Jdx = 0 To y_len - 1
                         tmp3 = t1(Jdx).Num
 
-                        If cmbWdt.gOコンボ順(tmp3) = "" Then
+                        If Array.IndexOf(cmbWdt.gOコンボ順, CStr(tmp3)) < 0 Then
                             t1(Jdx).Num = -1
                         Else
 
                             ' y_IDX keeps the last matched position, so a run of links from the
-                            ' same group skips the full scan. If the scan finds no match, the For
-                            ' loop leaves zIDX at t1.Length, and that value is stored as Num.
-                            If CInt(cmbWdt.gOコンボ順(y_IDX)) = tmp3 Then
+                            ' same group skips the full scan.
+                            If cmbWdt.gOコンボ順(y_IDX) = CStr(tmp3) Then
                                 zIDX = y_IDX
                             Else
-                                For zIDX = 0 To t1.Length - 1
-                                    If CInt(cmbWdt.gOコンボ順(zIDX)) = tmp3 Then
+                                For zIDX = 0 To cmbWdt.gOコンボ順.Length - 1
+                                    If cmbWdt.gOコンボ順(zIDX) = CStr(tmp3) Then
                                         y_IDX = zIDX
                                         Exit For
                                     End If
@@ -219,7 +218,7 @@ Partial Public Class A_メイン
                     gCMB編集中 = True
                     If FCB_リンク一覧.Items.Count > cmbWdt.gIOコンボIndex Then
                         FCB_リンク一覧.SelectedIndex = cmbWdt.gIOコンボIndex
-                    Else
+                    ElseIf FCB_リンク一覧.Items.Count > 0 Then
                         FCB_リンク一覧.SelectedIndex = 0
                     End If
                     gCMB編集中 = False
@@ -545,7 +544,7 @@ L1:
                 Idx2 = cmbWdt.gIOコンボIndex
                 If FCB_Mリンク一覧.Items.Count > Idx2 Then
                     FCB_Mリンク一覧.SelectedIndex = Idx2
-                Else
+                ElseIf FCB_Mリンク一覧.Items.Count > 0 Then
                     FCB_Mリンク一覧.SelectedIndex = 0
                 End If
                 gCMB編集中 = False

@@ -111,6 +111,15 @@ Public Class LauncherTest
     End Sub
 
     <Fact>
+    Public Sub ReorderingBeforeAnyGroupKeepsTheEmptyTitle()
+        Dim f = StartLauncher()
+        WithDialogs(Sub() f.FBU_リンク一覧制御.PerformClick(), ComboOrder(), Sub(d) DirectCast(d, D_コンボ設定).OK_Button.PerformClick())
+        Assert.Equal({""}, Names(f.FCB_リンク一覧))
+        AddGroup(f, "G")
+        Assert.Equal({"G"}, Names(f.FCB_リンク一覧))
+    End Sub
+
+    <Fact>
     Public Sub PageKeysSwitchGroupsWrappingInTheComboAndStoppingInTheGrid()
         WriteSetting("AsLinkMemoL.dat", "A", "B", "C")
         Dim f = StartLauncher()

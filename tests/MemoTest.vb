@@ -69,6 +69,15 @@ Public Class MemoTest
     End Sub
 
     <Fact>
+    Public Sub ReorderingBeforeAnyPageKeepsTheEmptyPage()
+        Dim f = Start()
+        WithDialogs(Sub() f.FBU_Mリンク一覧制御.PerformClick(), ComboOrder(), Sub(d) DirectCast(d, D_コンボ設定).OK_Button.PerformClick())
+        Assert.Equal({""}, Names(f.FCB_Mリンク一覧))
+        AddPage(f, "P", "text")
+        Assert.Equal({"P"}, Names(f.FCB_Mリンク一覧))
+    End Sub
+
+    <Fact>
     Public Sub DeletingTheLastPageLeavesTheOthersToSave()
         WriteSetting("AsLinkMemoM.dat", "P1" & vbTab & "one", "P2" & vbTab & "two")
         Dim f = Start()
