@@ -267,8 +267,11 @@ Partial Public Class A_メイン
             Me.Cursor = Cursors.WaitCursor
             ' The current combo selection is stored back first so the file holds the latest edits.
             ' Each save is skipped when its list is empty.
-            If FCB_リンク一覧.Items.Count > 0 Then リンク情報の退避(FCB_リンク一覧.SelectedIndex, -1) : リンク一覧保存()
-            If FCB_Mリンク一覧.Items.Count > 0 Then メモの退避(FCB_Mリンク一覧.SelectedIndex) : メモ保存()
+            Dim bl保存 As Boolean = True
+            If FCB_リンク一覧.Items.Count > 0 Then リンク情報の退避(FCB_リンク一覧.SelectedIndex, -1) : bl保存 = リンク一覧保存()
+            If FCB_Mリンク一覧.Items.Count > 0 Then メモの退避(FCB_Mリンク一覧.SelectedIndex) : bl保存 = メモ保存() And bl保存
+            ' A failed save keeps the change marks; its message is the one in the status bar.
+            If bl保存 = False Then ErrMsg = TSSL_Err.Text : Exit Try
             画面変更_初期()
             Xm保存処理 = True
         Catch ex As Exception

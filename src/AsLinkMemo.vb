@@ -589,13 +589,14 @@ Partial Public Class A_メイン
                     InputStr = EncryptString(InputStr, gINI情報.AP_DATA_ENC_PASSWORD)
                 End If
 
-                On Error Resume Next
                 i = FreeFile()
                 FileOpen(i, PPath, OpenMode.Output)
                 ' PrintLine adds a line break after the text.
                 PrintLine(i, InputStr)
                 FileClose(i)
 
+                ' A failed write of the data file goes to ErrHandler; a failed daily copy is skipped.
+                On Error Resume Next
                 InputPath2 = InputPath1 & "2"
                 LinkFile = New System.IO.FileInfo(PPath)
                 Backup2File = New System.IO.FileInfo(InputPath2)

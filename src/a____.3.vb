@@ -401,14 +401,13 @@ lbl_Err:
                 FileClose(intFile)
                 On Error GoTo lbl_Err
 
-                ' Errors are ignored from here on as well, so a failed main write or daily copy
-                ' does not report failure.
-                On Error Resume Next
+                ' A failed write of the main file goes to lbl_Err; a failed daily copy is ignored.
                 intFile = CShort(FreeFile())
                 FileOpen(intFile, strFile, OpenMode.Output)
                 PrintLine(intFile, strData)
                 FileClose(intFile)
 
+                On Error Resume Next
                 strBackup2 = strBackup & "2"
                 fiFile = New FileInfo(strFile)
                 fiBackup = New FileInfo(strBackup2)

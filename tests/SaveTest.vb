@@ -33,6 +33,28 @@ Public Class SaveTest
     End Sub
 
     <Fact>
+    Public Sub AFailedWriteIsReportedAndKeepsTheChangesToSave()
+        WriteSetting("AsLinkMemoL.dat", "G")
+        Dim f = StartLauncher()
+        WithDialogs(Sub() f.FBU_グリッド追加.PerformClick(), LinkDialog("T", "/tmp"))
+        f.TSSL_ホットキー説明M.PerformClick()
+        AddPage(f, "P", "text")
+        For Each name In {"AsLinkMemoL.dat", "AsLinkMemoM.dat"}
+            File.Delete(SettingFile(name))
+            Directory.CreateDirectory(SettingFile(name))
+        Next
+        Save(f, Press("OK"), Press("OK"), Press("OK"))
+        Assert.True(f.TSSL_ホットキー説明L.Font.Bold)
+        Assert.True(f.TSSL_ホットキー説明M.Font.Bold)
+        Directory.Delete(SettingFile("AsLinkMemoL.dat"))
+        Directory.Delete(SettingFile("AsLinkMemoM.dat"))
+        Save(f)
+        Assert.Equal("G" & vbCrLf & LinkRow("G", "T", "/tmp") & vbCrLf, Read("AsLinkMemoL.dat"))
+        Assert.Equal("P" & vbTab & "text" & vbCrLf, Read("AsLinkMemoM.dat"))
+        Assert.False(f.TSSL_ホットキー説明M.Font.Bold)
+    End Sub
+
+    <Fact>
     Public Sub TheSettingsSaveRefusesWhileStorageSettingsOnScreenDiffer()
         Dim f = Start()
         AddPage(f, "P", "text")
