@@ -181,6 +181,11 @@ Partial Public Class A_メイン
             Catch ex As Exception
                 ReDim Line0(0)
                 Line0(0) = ""
+                ' The unread file may hold links: the count stays nonzero, so a save over it asks first.
+                cnt = -1
+                gErr = True
+                TSSL_Err.Text = ex.Message
+                MsgBox(ex.Message, vbOKOnly, Me.Text)
             End Try
 
             FileNo1.Close()
@@ -192,7 +197,7 @@ Partial Public Class A_メイン
             gCMB編集中 = True
 
             ' If reading or decrypting failed, EndRow keeps its default 0 and Line0 holds one
-            ' empty line, so nothing is loaded.
+            ' empty line, so nothing is loaded and the count stays at -1.
             For Row = 0 To EndRow
                 If Line0(Row) <> "" Then
                     Item = Split(Line0(Row), vbTab)
@@ -323,6 +328,9 @@ Partial Public Class A_メイン
                 Line0 = Split(InputStr, vbCrLf)
                 EndRow = Line0.Length - 1
             Catch ex As Exception
+                gErr = True
+                TSSL_Err.Text = ex.Message
+                MsgBox(ex.Message, vbOKOnly, Me.Text)
             End Try
 
             FileNo2.Close()
@@ -359,6 +367,8 @@ Partial Public Class A_メイン
             Else
                 gOrgメモ数 = Num
             End If
+            ' The unread file may hold memos: the count stays nonzero, so a save over it asks first.
+            If Line0 Is Nothing Then gOrgメモ数 = -1
         Else
             FCB_Mリンク一覧.Items.Add("")
             FCB_Mリンク一覧.SelectedIndex = 0

@@ -172,9 +172,14 @@ Public Class SaveTest
         Quit(f)
 
         File.WriteAllText(SettingFile("AsLinkMemo.ini"), Read("AsLinkMemo.ini").Replace("ENC_PASSWOR=secret", "ENC_PASSWOR=wrong"))
-        f = Start()
+        WriteSetting("AsLinkMemoL.dat", "G")
+        Dim memo = Read("AsLinkMemoM.dat")
+        f = Start(Press("OK"), Press("OK"))
         Assert.Equal({""}, Names(f.FCB_Mリンク一覧))
         Assert.Equal("", f.FT_MEMO.Text)
+        Save(f, Press("No", "データがすべて削除されています。"), Press("No", "メモがすべて削除されています。"))
+        Assert.Equal("G" & vbCrLf, Read("AsLinkMemoL.dat"))
+        Assert.Equal(memo, Read("AsLinkMemoM.dat"))
     End Sub
 
     ''' <summary>Mono's file dialog: the path into its file name box, then Open</summary>
