@@ -94,7 +94,6 @@ Public Class C_設定
                 Catch ex As Exception
                     ErrMsg = ex.Message
                 End Try
-                System.IO.File.Delete("C:\test.txt")
                 ' Any probe failure leaves blStream False, so this message replaces the exception
                 ' text stored in ErrMsg.
                 If (blStream = False) Then
@@ -512,6 +511,7 @@ ERR_PROC:
         Dim lnk As String
         Dim shdir As String
 
+        On Error GoTo ERR_PROC
 
         shdir = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", "Common Startup", "")
         If (shdir = "") Then
@@ -542,7 +542,10 @@ ERR_PROC:
             MsgBox("ショートカットはスタートアップに登録されていません。", MsgBoxStyle.OkOnly, Me.Text)
             Exit Sub
         End If
+        Exit Sub
 
+ERR_PROC:
+        MsgBox("" & Err.Description, MsgBoxStyle.OkOnly, Me.Text)
     End Sub
 
     ''' <summary>

@@ -136,6 +136,14 @@ Public Class SaveTest
         File.WriteAllText(exeIni, "[FormSet]" & vbCrLf & "MWordWrap=True" & vbCrLf)
         Dim f = Start()
         Assert.True(f.FCH_折返し.Checked)
+        ' A file of the user's that MONO_IOMAP takes for C:\test.txt: the EXE folder's write probe leaves it alone
+        Diagnostics.Process.Start("touch", "C:\\test.txt").WaitForExit() ' the argument line reads \\ as \
+        Try
+            WithDialogs(Sub() f.FBU_設定1.PerformClick(), Sub(d) DirectCast(d, C_設定).OK_Button.PerformClick())
+            Assert.True(File.Exists("C:\test.txt"))
+        Finally
+            File.Delete("C:\test.txt")
+        End Try
         WithDialogs(Sub() f.FBU_設定1.PerformClick(),
                     Sub(d)
                         Dim settings = DirectCast(d, C_設定)
