@@ -138,9 +138,11 @@ Public Class E_検索
                                 serLen = ser
                             Else
                                 Dim m As Match = Nothing
-                                m = Regex.Match(srcLne, ser, RegexOptions.IgnoreCase)
+                                ' The rest is matched within the whole line, so anchors and word
+                                ' boundaries still see what was cut off.
+                                m = New Regex(ser, RegexOptions.IgnoreCase).Match(lne, gyoPos)
                                 If m.Success Then
-                                    hitPos = m.Index + 1 'Index
+                                    hitPos = m.Index - gyoPos + 1 'Index
                                     serLen = m.Value
                                 Else
                                     hitPos = 0
@@ -158,10 +160,11 @@ Public Class E_検索
             End If
 
         Catch ex As Exception
-            ' Any error, such as an invalid pattern, ends the search quietly and keeps the rows
-            ' found so far.
+            ' Any error, such as an invalid pattern, ends the search with its message and keeps the
+            ' rows found so far.
             Dim msg As String
             msg = ex.Message
+            MsgBox(msg, vbOKOnly, Me.Text)
         End Try
 
     End Sub

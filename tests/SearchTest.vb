@@ -74,7 +74,7 @@ Public Class SearchTest
         Assert.Equal({"p 1 1 1 0", "p 2 1 5 0", "p 3 1 9 0"}, Hits(s))
         Search(s, "c.", False, True)
         Assert.Equal({"p 2 1 5 2", "p 3 2 10 2"}, Hits(s))
-        Search(s, "(", False, True)
+        WithDialogs(Sub() Search(s, "(", False, True), Press("OK"))
         Assert.Empty(Hits(s))
         Search(s, "  ", False)
         Assert.Empty(Hits(s))
