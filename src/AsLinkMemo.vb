@@ -49,6 +49,7 @@ Partial Public Class A_メイン
                         End If
                     End If
                 End If
+                ImmReleaseContext(My.Forms.A_メイン.FT_MEMO.Handle.ToInt32(), hIMC)
             Catch ex As Exception
                 mode = ImeMode.Off
             End Try
@@ -439,6 +440,7 @@ Partial Public Class A_メイン
         End If
 
         Sariginfo.Close()
+        Sariginfo.Dispose()
         Sariginfo = Nothing
     End Sub
 
@@ -506,6 +508,7 @@ Partial Public Class A_メイン
             End If
 
             Sariginfo.Close()
+            Sariginfo.Dispose()
         End If
         Sariginfo = Nothing
     End Sub

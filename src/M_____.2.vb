@@ -282,9 +282,9 @@ ErrorHandler:
 		path = path & "system32\command.com"
 
 		strCommand = "cmd.exe /c " & shell内容
-		' Shell is called without its Wait argument, so it returns as soon as the process starts.
-		' cmd.exe /c ends once the command line finishes, and Hide keeps its window out of sight.
-		taskid = Shell(strCommand, AppWinStyle.Hide)
+		' Shell waits until cmd.exe /c ends, that is until the command line finishes, and Hide keeps
+		' its window out of sight.
+		taskid = Shell(strCommand, AppWinStyle.Hide, True)
 
 		Do
 			lngRet = M_共通定数.IsWindow(WinHandle)
@@ -925,8 +925,8 @@ ErrorHandler:
         'ファイルの存在を確認する
         logFile = New IO.FileInfo(str保存ファイル名)
 
-        'ログオブジェクト生成
-        exeLog = New Logging.Log
+        'アプリケーションのログオブジェクト
+        exeLog = My.Application.Log
 
         'ログ出力をテキストライターにチェック
         strlog = ""

@@ -247,9 +247,11 @@ Partial Public Class A_メイン
 
 L0:
         cmbWdt.Close()
+        cmbWdt.Dispose()
         cmbWdt = Nothing
         Exit Sub
 L1:
+        cmbWdt.Dispose()
         e_text2 = Err.Description
         gErr = True
         TSSL_Err.Text = e_text2
@@ -282,10 +284,10 @@ L1:
 
         ' Both hotkeys are released before the dialog opens. ホットキー設定 registers them again after it
         ' closes, whether the result is OK or Cancel. The second hotkey is released only when
-        ' hotkeyID is nonzero.
+        ' hotkeyID2 is nonzero.
         M_共通関数2.UnregisterHotKey(Handle, hotkeyID)
         M_共通関数2.GlobalDeleteAtom(hotkeyID)
-        If hotkeyID <> 0 Then
+        If hotkeyID2 <> 0 Then
             M_共通関数2.UnregisterHotKey(Handle, hotkeyID2)
             M_共通関数2.GlobalDeleteAtom(hotkeyID2)
         End If
@@ -571,9 +573,11 @@ L1:
 
 L0:
         cmbWdt.Close()
+        cmbWdt.Dispose()
         cmbWdt = Nothing
         Exit Sub
 L1:
+        cmbWdt.Dispose()
         e_text2 = Err.Description
         gErr = True
         TSSL_Err.Text = e_text2

@@ -8,8 +8,8 @@
  * - RegisterHotKey / UnregisterHotKey: registrations are only recorded (a second registration
  *   of the same key combination is refused). X11 has no global hotkey service here, so
  *   WM_HOTKEY reaches the form only when it is sent to it.
- * - ImmGetContext / ImmGetOpenStatus / ImmGetConversionStatus: the answers of a system without
- *   an input method (no context, closed).
+ * - ImmGetContext / ImmReleaseContext / ImmGetOpenStatus / ImmGetConversionStatus: the answers
+ *   of a system without an input method (no context, closed).
  */
 #include <stdint.h>
 #include <stdio.h>
@@ -251,6 +251,8 @@ int UnregisterHotKey(intptr_t hwnd, int id)
 /* ---- input method: none here ---- */
 
 int ImmGetContext(int64_t hwnd) { (void)hwnd; return 0; }
+
+int ImmReleaseContext(int hwnd, int himc) { (void)hwnd; (void)himc; return 1; }
 
 int ImmGetOpenStatus(int himc) { (void)himc; return 0; }
 
