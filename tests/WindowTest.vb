@@ -40,7 +40,7 @@ Public Class WindowTest
         Assert.False(f.IsDisposed)
         Dim icon = Field(Of NotifyIcon)(f, "_m_objNotifyIcon")
         Raise(icon, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-        WaitFor(Function() f.Visible)
+        WaitFor(Function() f.Visible AndAlso f.WindowState = FormWindowState.Normal)
         Assert.True(f.Visible)
         Assert.Equal(FormWindowState.Normal, f.WindowState)
         WithDialogs(Sub() f.設定ToolStripMenuItem.PerformClick(), Sub(d) DirectCast(d, C_設定).Cancel_Button.PerformClick())
