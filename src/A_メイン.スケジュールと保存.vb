@@ -56,15 +56,15 @@ Partial Public Class A_メイン
         Dim i曜日 As Int16
         ' Zero means the link has no schedule, so it always counts as checked. A link that is
         ' already unchecked stays that way until it is confirmed elsewhere.
-        If SJ_RB選択 = 0 Then bl確認済 = True : Exit Sub
+        If SJ_RB選択 = E_SJ_RB_SELECT.指定なし Then bl確認済 = True : Exit Sub
         If bl確認済 = False Then Exit Sub
         ' Works out the most recent due date on or before today. If SJ_日付 is not a date, or the
         ' mode is unknown, dt確認日時 keeps the default Date value, which is never later than d前回日時,
         ' so the link stays checked.
         Select Case SJ_RB選択
-            Case 1 '固定日付の時
+            Case E_SJ_RB_SELECT.指定日 '固定日付の時
                 If IsDate(SJ_日付) Then dt確認日時 = SJ_日付
-            Case 2 '何曜日の時 (0:日曜日 = vb1)
+            Case E_SJ_RB_SELECT.毎週 '何曜日の時 (0:日曜日 = vb1)
                 ' Days since the chosen weekday last occurred. The combo index follows DayOfWeek,
                 ' with 0 for Sunday. Example: today is Wednesday (3) and Monday (1) is chosen, so
                 ' the result is 2 and the due date is two days ago. The same weekday gives 0,
@@ -72,7 +72,7 @@ Partial Public Class A_メイン
                 i曜日 = Now.DayOfWeek - SJ_コンボ選択
                 If i曜日 < 0 Then i曜日 = 7 + i曜日
                 dt確認日時 = DateAdd(DateInterval.Day, -i曜日, Now)
-            Case 3 '毎月日付の時
+            Case E_SJ_RB_SELECT.毎月 '毎月日付の時
                 ' The combo index is zero-based, so index 9 means the 10th. Before the 10th, the
                 ' 10th of the previous month is used; a day that month lacks rolls into this one.
                 If Now.Day >= SJ_コンボ選択 + 1 Then
@@ -80,7 +80,7 @@ Partial Public Class A_メイン
                 Else
                     dt確認日時 = DateSerial(DateAdd(DateInterval.Month, -1, Now).Year, DateAdd(DateInterval.Month, -1, Now).Month, SJ_コンボ選択 + 1)
                 End If
-            Case 4 'なんて呼ぶの？
+            Case E_SJ_RB_SELECT.その他 'なんて呼ぶの？
                 ' Index 0 falls due on the 5th, 15th and 25th. Index 1 falls due on the 1st and
                 ' 16th. Before the first of these in a month, the last one of the previous month
                 ' applies.
@@ -122,15 +122,13 @@ Partial Public Class A_メイン
     Private Sub スケジュール変更時制御(ByVal blスケジュール使用 As Boolean)
         If blスケジュール使用 = False Then
             For Each fLink As _Cリンク情報 In gリンク情報
-                fLink.SJ_RB選択 = 0
+                fLink.SJ_RB選択 = E_SJ_RB_SELECT.指定なし
                 fLink.SJ_確認済 = True
             Next
             With FDGV_Link
                 For Each dgvRowData As DataGridViewRow In .Rows
-                    ' Column 5 holds SJ_RB選択 and column 8 holds SJ_確認済. These indexes must match
-                    ' the grid's column order.
-                    dgvRowData.Cells(5).Value = 0 'SJ_RB選択
-                    dgvRowData.Cells(8).Value = True 'SJ_確認済
+                    dgvRowData.Cells(G_DGV_SJ_RB選択).Value = E_SJ_RB_SELECT.指定なし
+                    dgvRowData.Cells(G_DGV_SJ_済).Value = True
                 Next
             End With
             コンボ内スケジュール残処理()
@@ -151,9 +149,9 @@ Partial Public Class A_メイン
             ' 1 means the exe folder. 2 with a non-empty path means that folder, with a separator
             ' added when it is missing. For example, "D:\data" gives "D:\data\" + Title + "L.dat".
             ' Any other value means the settings folder.
-            If gINI情報.AP_DATA_POS = 1 Then
+            If gINI情報.AP_DATA_POS = C_設定.POS.EXE直下 Then
                 Return EXE直下_リンク
-            ElseIf gINI情報.AP_DATA_POS = 2 And Not gINI情報.AP_DATA_PATH = "" Then
+            ElseIf gINI情報.AP_DATA_POS = C_設定.POS.任意 And Not gINI情報.AP_DATA_PATH = "" Then
                 If Not gINI情報.AP_DATA_PATH.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
                     Return gINI情報.AP_DATA_PATH & System.IO.Path.DirectorySeparatorChar & My.Application.Info.Title & "L.dat"
                 Else
@@ -172,9 +170,9 @@ Partial Public Class A_メイン
     Private Overloads ReadOnly Property GetメモファイルPath(Optional ByVal blEXE直下 As Boolean = False) '現在有効メモファイルパス取得
         Get
             ' Passing blEXE直下 forces the exe folder whatever AP_DATA_POS holds.
-            If gINI情報.AP_DATA_POS = 1 Or (blEXE直下) Then
+            If gINI情報.AP_DATA_POS = C_設定.POS.EXE直下 Or (blEXE直下) Then
                 Return EXE直下_メモ
-            ElseIf gINI情報.AP_DATA_POS = 2 And Not gINI情報.AP_DATA_PATH = "" Then
+            ElseIf gINI情報.AP_DATA_POS = C_設定.POS.任意 And Not gINI情報.AP_DATA_PATH = "" Then
                 If Not gINI情報.AP_DATA_PATH.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
                     Return gINI情報.AP_DATA_PATH & System.IO.Path.DirectorySeparatorChar & My.Application.Info.Title & "M.dat"
                 Else
@@ -196,7 +194,7 @@ Partial Public Class A_メイン
             ' Flag 1 adds the previous month as "_yyyyMM", so a run in January gets December of
             ' the year before.
             If iFlg = 1 Then strAdd = "_" & Format(DateAdd(DateInterval.Month, -1, Now), "yyyyMM")
-            If gINI情報.AP_BACKUP_POS = 1 Then
+            If gINI情報.AP_BACKUP_POS = C_設定.POS.EXE直下 Then
                 Return EXE直下_リンクバックアップ(strAdd)
             Else
                 Return GetSettingPath() & My.Application.Info.Title & "L" & strAdd & ".bak"
@@ -212,7 +210,7 @@ Partial Public Class A_メイン
         Get
             Dim strAdd As String = ""
             If iFlg = 1 Then strAdd = "_" & Format(DateAdd(DateInterval.Month, -1, Now), "yyyyMM")
-            If gINI情報.AP_BACKUP_POS = 1 Then
+            If gINI情報.AP_BACKUP_POS = C_設定.POS.EXE直下 Then
                 Return EXE直下_メモバックアップ(strAdd)
             Else
                 Return GetSettingPath() & My.Application.Info.Title & "M" & strAdd & ".bak"

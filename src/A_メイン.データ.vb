@@ -32,9 +32,9 @@ Partial Public Class A_メイン
                     If ret <> 0 Then
                         ' Flag 1 marks native input, 2 katakana and 8 full width, so 3 means
                         ' native katakana. Any failure reports Off.
-                        If (conversion And 1) = 1 Then
-                            If (conversion And 3) = 3 Then
-                                If (conversion And 8) = 8 Then
+                        If (conversion And IME_CMODE_NATIVE) = IME_CMODE_NATIVE Then
+                            If (conversion And IME_CMODE_LANGUAGE) = IME_CMODE_LANGUAGE Then
+                                If (conversion And IME_CMODE_FULLSHAPE) = IME_CMODE_FULLSHAPE Then
                                     mode = ImeMode.Katakana
                                 Else
                                     mode = ImeMode.KatakanaHalf
@@ -42,7 +42,7 @@ Partial Public Class A_メイン
                             Else
                                 mode = ImeMode.Hiragana
                             End If
-                        ElseIf (conversion And 8) = 8 Then
+                        ElseIf (conversion And IME_CMODE_FULLSHAPE) = IME_CMODE_FULLSHAPE Then
                             mode = ImeMode.AlphaFull
                         Else
                             mode = ImeMode.Alpha
@@ -88,7 +88,7 @@ Partial Public Class A_メイン
         If FDGV_Link.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.Cell Then
             ' Whichever cell is under the mouse shows the description from column 3 as its
             ' tooltip.
-            FDGV_Link.Rows(FDGV_Link.HitTest(e.X, e.Y).RowIndex).Cells(FDGV_Link.HitTest(e.X, e.Y).ColumnIndex).ToolTipText = M_共通関数.M改行変換(FDGV_Link.Rows(FDGV_Link.HitTest(e.X, e.Y).RowIndex).Cells(3).Value, True)
+            FDGV_Link.Rows(FDGV_Link.HitTest(e.X, e.Y).RowIndex).Cells(FDGV_Link.HitTest(e.X, e.Y).ColumnIndex).ToolTipText = M_共通関数.M改行変換(FDGV_Link.Rows(FDGV_Link.HitTest(e.X, e.Y).RowIndex).Cells(G_DGV_EXP).Value, True)
         End If
     End Sub
 
@@ -205,25 +205,25 @@ Partial Public Class A_メイン
                     If Item.Length = 1 Then
                         '文字長さ１なら、新旧変換ファイル仮判定
                         If Row = 0 Then
-                            FCB_リンク一覧.Items(0) = Item(0)
-                            FCB_リンク一覧.Text = Item(0)
+                            FCB_リンク一覧.Items(0) = Item(G_内容_一覧名)
+                            FCB_リンク一覧.Text = Item(G_内容_一覧名)
                             ComboInd = 0
                         End If
-                        If M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(0)) = -1 Then
-                            FCB_リンク一覧.Items.Add(Item(0))
+                        If M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(G_内容_一覧名)) = -1 Then
+                            FCB_リンク一覧.Items.Add(Item(G_内容_一覧名))
                             ComboInd = ComboInd + 1
                         End If
                     Else
                         ' Saved rows end with a tab, so Split gives ten fields. This keeps nine
                         ' and pads shorter rows with Nothing so they still load.
-                        ReDim Preserve Item(8)
+                        ReDim Preserve Item(G_内容MAX)
                         If Row = 0 Then
-                            FCB_リンク一覧.Items(0) = Item(0)
-                            FCB_リンク一覧.Text = Item(0)
+                            FCB_リンク一覧.Items(0) = Item(G_内容_一覧名)
+                            FCB_リンク一覧.Text = Item(G_内容_一覧名)
                             ComboInd = 0
                         End If
-                        If M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(0)) = -1 Then
-                            FCB_リンク一覧.Items.Add(Item(0))
+                        If M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(G_内容_一覧名)) = -1 Then
+                            FCB_リンク一覧.Items.Add(Item(G_内容_一覧名))
                             ComboInd = ComboInd + 1
                         End If
                         ReDim Preserve gリンク情報(cnt)
@@ -231,16 +231,16 @@ Partial Public Class A_メイン
                         ' A link is tied to its title by combo index, and リンク一覧保存 writes the title
                         ' back through Items(Num). The combo order must therefore stay as loaded
                         ' while Num values are in use.
-                        gリンク情報(cnt).Num = M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(0))
-                        gリンク情報(cnt).NAME = Item(1)
-                        gリンク情報(cnt).LINK = Item(2)
-                        gリンク情報(cnt).説明文 = Item(3)
-                        gリンク情報(cnt).区分 = FBXStrToCur(Item(4))
-                        gリンク情報(cnt).SJ_RB選択 = FBXStrToCur(Item(5))
-                        gリンク情報(cnt).SJ_日付 = Item(6)
-                        gリンク情報(cnt).SJ_コンボ選択 = FBXStrToCur(Item(7))
+                        gリンク情報(cnt).Num = M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(G_内容_一覧名))
+                        gリンク情報(cnt).NAME = Item(G_内容_NAME)
+                        gリンク情報(cnt).LINK = Item(G_内容_LINK)
+                        gリンク情報(cnt).説明文 = Item(G_内容_EXP)
+                        gリンク情報(cnt).区分 = FBXStrToCur(Item(G_内容_KBN))
+                        gリンク情報(cnt).SJ_RB選択 = FBXStrToCur(Item(G_内容_SJ_RB選択))
+                        gリンク情報(cnt).SJ_日付 = Item(G_内容_SJ_日付)
+                        gリンク情報(cnt).SJ_コンボ選択 = FBXStrToCur(Item(G_内容_SJ_コンボ))
                         If gINI情報.AP_LINK_スケジュール使用 Then
-                            blskdNG = IIf(FBXStrToCur(Item(8)) = 1, True, False)
+                            blskdNG = IIf(FBXStrToCur(Item(G_内容_SJ_確認済)) = 1, True, False)
                             ' A saved check mark counts only while スケジュール確認 accepts it. Otherwise
                             ' the link goes back to unchecked and the launcher display is
                             ' refreshed after loading.
@@ -253,13 +253,13 @@ Partial Public Class A_メイン
                                 End If
                             End If
                         Else
-                            gリンク情報(cnt).SJ_RB選択 = 0
+                            gリンク情報(cnt).SJ_RB選択 = E_SJ_RB_SELECT.指定なし
                             ' Without schedules every link counts as checked, so none is left
                             ' pending.
                             blskdNG = True
                         End If
                         gリンク情報(cnt).SJ_確認済 = blskdNG
-                        If blskdNG = False And M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(0)) <> 0 Then
+                        If blskdNG = False And M_共通関数.MGetCmbIndex(FCB_リンク一覧, Item(G_内容_一覧名)) <> 0 Then
                             g選択コンボ外確認残有 = True
                         End If
                         cnt = cnt + 1
@@ -460,19 +460,19 @@ Partial Public Class A_メイン
             Row = FDGV_Link.SelectedCells(0).RowIndex
 
             'レコードデータをクラスへ移行
-            Sariginfo.Gリンク.NAME = FDGV_Link.Rows(Row).Cells(1).Value
-            Sariginfo.Gリンク.LINK = FDGV_Link.Rows(Row).Cells(2).Value
-            Sariginfo.Gリンク.説明文 = FDGV_Link.Rows(Row).Cells(3).Value
-            Sariginfo.Gリンク.区分 = FDGV_Link.Rows(Row).Cells(4).Value
+            Sariginfo.Gリンク.NAME = FDGV_Link.Rows(Row).Cells(G_DGV_NAME).Value
+            Sariginfo.Gリンク.LINK = FDGV_Link.Rows(Row).Cells(G_DGV_LINK).Value
+            Sariginfo.Gリンク.説明文 = FDGV_Link.Rows(Row).Cells(G_DGV_EXP).Value
+            Sariginfo.Gリンク.区分 = FDGV_Link.Rows(Row).Cells(G_DGV_KBN).Value
             Sariginfo.スケジュール使用制御(gINI情報.AP_LINK_スケジュール使用)
             ' With schedules off the dialog gets blank schedule fields, and the same cleared
             ' values are written back to the row.
             If gINI情報.AP_LINK_スケジュール使用 Then
-                Sariginfo.Gリンク.SJ_RB選択 = FDGV_Link.Rows(Row).Cells(5).Value
-                Sariginfo.Gリンク.SJ_日付 = FDGV_Link.Rows(Row).Cells(6).Value
-                Sariginfo.Gリンク.SJ_コンボ選択 = FDGV_Link.Rows(Row).Cells(7).Value
+                Sariginfo.Gリンク.SJ_RB選択 = FDGV_Link.Rows(Row).Cells(G_DGV_SJ_RB選択).Value
+                Sariginfo.Gリンク.SJ_日付 = FDGV_Link.Rows(Row).Cells(G_DGV_SJ_日付).Value
+                Sariginfo.Gリンク.SJ_コンボ選択 = FDGV_Link.Rows(Row).Cells(G_DGV_SJ_コンボ).Value
             Else
-                Sariginfo.Gリンク.SJ_RB選択 = 0
+                Sariginfo.Gリンク.SJ_RB選択 = E_SJ_RB_SELECT.指定なし
                 Sariginfo.Gリンク.SJ_日付 = ""
                 Sariginfo.Gリンク.SJ_コンボ選択 = 0
             End If
@@ -489,15 +489,15 @@ Partial Public Class A_メイン
             Sariginfo.ShowDialog()
 
             If Sariginfo.G使用 Then
-                FDGV_Link.Rows(Row).Cells(1).Value = Sariginfo.Gリンク.NAME
-                FDGV_Link.Rows(Row).Cells(2).Value = Sariginfo.Gリンク.LINK
-                FDGV_Link.Rows(Row).Cells(3).Value = Sariginfo.Gリンク.説明文
-                FDGV_Link.Rows(Row).Cells(4).Value = Sariginfo.Gリンク.区分
-                FDGV_Link.Rows(Row).Cells(5).Value = Sariginfo.Gリンク.SJ_RB選択
-                FDGV_Link.Rows(Row).Cells(6).Value = Sariginfo.Gリンク.SJ_日付
-                FDGV_Link.Rows(Row).Cells(7).Value = Sariginfo.Gリンク.SJ_コンボ選択
+                FDGV_Link.Rows(Row).Cells(G_DGV_NAME).Value = Sariginfo.Gリンク.NAME
+                FDGV_Link.Rows(Row).Cells(G_DGV_LINK).Value = Sariginfo.Gリンク.LINK
+                FDGV_Link.Rows(Row).Cells(G_DGV_EXP).Value = Sariginfo.Gリンク.説明文
+                FDGV_Link.Rows(Row).Cells(G_DGV_KBN).Value = Sariginfo.Gリンク.区分
+                FDGV_Link.Rows(Row).Cells(G_DGV_SJ_RB選択).Value = Sariginfo.Gリンク.SJ_RB選択
+                FDGV_Link.Rows(Row).Cells(G_DGV_SJ_日付).Value = Sariginfo.Gリンク.SJ_日付
+                FDGV_Link.Rows(Row).Cells(G_DGV_SJ_コンボ).Value = Sariginfo.Gリンク.SJ_コンボ選択
                 ' Column 8 holds the checked mark, so saving an edit marks the link as checked.
-                FDGV_Link.Rows(Row).Cells(8).Value = True
+                FDGV_Link.Rows(Row).Cells(G_DGV_SJ_済).Value = True
 
                 リンク情報色変更(Row)
                 FDGV_Link.Refresh()

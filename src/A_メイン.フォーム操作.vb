@@ -46,16 +46,16 @@ Partial Public Class A_メイン
             '↓ver.1.0.0.45変更 主にUAC関連のために設定変更  イントラネット設置では必要なし
 
             If File.Exists(gIniFileNameE) = True Then
-                gINI情報.AP_INI_POS = 1
+                gINI情報.AP_INI_POS = C_設定.POS.EXE直下
                 gIniFileName = gIniFileNameE
             Else
-                gINI情報.AP_INI_POS = 0
+                gINI情報.AP_INI_POS = C_設定.POS.ユーザフォルダ
                 gIniFileName = gIniFileNameU
 
             End If
             ' Neither INI file exists, so this is a first run. AP_INI_POS = 0 already means the
             ' EXE-folder file is missing.
-            If gINI情報.AP_INI_POS = 0 And File.Exists(gIniFileNameE) = False And File.Exists(gIniFileNameU) = False Then
+            If gINI情報.AP_INI_POS = C_設定.POS.ユーザフォルダ And File.Exists(gIniFileNameE) = False And File.Exists(gIniFileNameU) = False Then
                 blShot = True
             End If
 
@@ -113,7 +113,7 @@ Partial Public Class A_メイン
             Dim fs2 As New FileStream(gIniFileName, System.IO.FileMode.OpenOrCreate)
             ' The read check applies only to an INI in the EXE folder. The write check below
             ' applies to either location.
-            If gINI情報.AP_INI_POS = 1 And fs2.CanRead = False Then
+            If gINI情報.AP_INI_POS = C_設定.POS.EXE直下 And fs2.CanRead = False Then
                 sErrMsg = "iniファイルは読み込みできません。セキュリティ設定を変更して再実行してください。"
                 gErr = True
                 TSSL_Err.Text = sErrMsg
@@ -146,7 +146,7 @@ Partial Public Class A_メイン
             gINI情報.AP_MEMO_FONTNAME = "ＭＳ ゴシック"
             gINI情報.AP_MEMO_FONTSIZE = 9
             gINI情報.AP_MEMO_FONTSTYLE = FontStyle.Regular
-            gINI情報.AP_DATA_POS = 0
+            gINI情報.AP_DATA_POS = C_設定.POS.ユーザフォルダ
             gINI情報.AP_DATA_MONBAK = False
             gINI情報.AP_DATA_ENC = False
             gINI情報.AP_DATA_ENC_PASSWORD = ""
@@ -249,7 +249,7 @@ Partial Public Class A_メイン
             初期設定()
             ' Column 2 fills the rest of the grid width. The extra 1 pixel keeps a horizontal
             ' scrollbar from appearing.
-            FDGV_Link.Columns(2).Width = FDGV_Link.Width - FDGV_Link.Columns(1).Width - 1
+            FDGV_Link.Columns(G_DGV_LINK).Width = FDGV_Link.Width - FDGV_Link.Columns(G_DGV_NAME).Width - 1
             ホットキー設定(gINI情報)
             'リンク一覧読み込み処理
 
@@ -424,11 +424,11 @@ Partial Public Class A_メイン
 
         ' The INI was switched to the user folder while an EXE-folder file was in use. That file
         ' is deleted because startup prefers it whenever it exists.
-        If gINI情報.AP_INI_POS = 0 And gIniFileName <> gIniFileNameU Then
+        If gINI情報.AP_INI_POS = C_設定.POS.ユーザフォルダ And gIniFileName <> gIniFileNameU Then
             File.Delete(gIniFileNameE)
         End If
 
-        If gINI情報.AP_INI_POS = 1 Then
+        If gINI情報.AP_INI_POS = C_設定.POS.EXE直下 Then
             gIniFileName = gIniFileNameE
         Else
             gIniFileName = gIniFileNameU
@@ -500,9 +500,9 @@ Partial Public Class A_メイン
 
     Private Sub FCH_リンク表示_CheckedChanged(sender As Object, e As EventArgs) Handles FCH_リンク表示.CheckedChanged
         If FCH_リンク表示.Checked Then
-            FDGV_Link.Columns(2).Visible = True
+            FDGV_Link.Columns(G_DGV_LINK).Visible = True
         Else
-            FDGV_Link.Columns(2).Visible = False
+            FDGV_Link.Columns(G_DGV_LINK).Visible = False
         End If
         グリッド幅調整()
     End Sub
@@ -515,7 +515,7 @@ Partial Public Class A_メイン
 
     Private Sub FDGV_Link_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles FDGV_Link.CellEnter
         If FDGV_Link.SelectedRows.Count > 0 Then
-            FT_リンク説明.Text = M改行変換(FDGV_Link.Rows(FDGV_Link.SelectedCells(0).RowIndex).Cells(3).Value, True)
+            FT_リンク説明.Text = M改行変換(FDGV_Link.Rows(FDGV_Link.SelectedCells(0).RowIndex).Cells(G_DGV_EXP).Value, True)
         End If
     End Sub
     Private Sub FDGV_Link_KeyDown(sender As Object, e As KeyEventArgs) Handles FDGV_Link.KeyDown
@@ -527,8 +527,8 @@ Partial Public Class A_メイン
             index = FDGV_Link.SelectedRows(0).Index
             ' Column 8 is set only on the first launch of a row. Later launches do not mark the
             ' list as changed again.
-            If CBool(FDGV_Link.Rows(index).Cells(8).Value) = False Then
-                FDGV_Link.Rows(index).Cells(8).Value = True
+            If CBool(FDGV_Link.Rows(index).Cells(G_DGV_SJ_済).Value) = False Then
+                FDGV_Link.Rows(index).Cells(G_DGV_SJ_済).Value = True
                 画面変更_ランチャ更新(False)
                 リンク情報色変更(index)
             End If
@@ -570,7 +570,7 @@ Err:
                 Exit Sub
             End If
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                FT_リンク説明.Text = M改行変換(FDGV_Link.Rows(FDGV_Link.SelectedCells(0).RowIndex).Cells(3).Value, True)
+                FT_リンク説明.Text = M改行変換(FDGV_Link.Rows(FDGV_Link.SelectedCells(0).RowIndex).Cells(G_DGV_EXP).Value, True)
                 Exit Sub
             End If
         End If
@@ -670,7 +670,7 @@ Err:
                     FDGV_Link.Rows(x - 1).Cells(i).Value = FDGV_Link.Rows(x + 1).Cells(i).Value
                 Next
                 FDGV_Link.Rows.RemoveAt(x + 1)
-                FDGV_Link.CurrentCell = FDGV_Link.Rows(x - 1).Cells(1)
+                FDGV_Link.CurrentCell = FDGV_Link.Rows(x - 1).Cells(G_DGV_NAME)
                 画面変更_ランチャ更新(False)
 
             End If
@@ -694,7 +694,7 @@ Err:
                     FDGV_Link.Rows(x + 2).Cells(i).Value = FDGV_Link.Rows(x).Cells(i).Value
                 Next
                 FDGV_Link.Rows.RemoveAt(x)
-                FDGV_Link.CurrentCell = FDGV_Link.Rows(x + 1).Cells(1)
+                FDGV_Link.CurrentCell = FDGV_Link.Rows(x + 1).Cells(G_DGV_NAME)
                 画面変更_ランチャ更新(False)
             End If
 

@@ -25,22 +25,22 @@ Partial Public Class A_メイン
                 FDGV_Link.Rows.Add()
 
                 intRow = FDGV_Link.RowCount - 1
-                FDGV_Link.Rows(intRow).Cells(0).Value = intIndex
-                FDGV_Link.Rows(intRow).Cells(1).Value = gリンク情報(i).NAME
-                FDGV_Link.Rows(intRow).Cells(2).Value = gリンク情報(i).LINK
-                FDGV_Link.Rows(intRow).Cells(3).Value = gリンク情報(i).説明文
-                FDGV_Link.Rows(intRow).Cells(4).Value = gリンク情報(i).区分
-                FDGV_Link.Rows(intRow).Cells(5).Value = gリンク情報(i).SJ_RB選択
-                FDGV_Link.Rows(intRow).Cells(6).Value = gリンク情報(i).SJ_日付
-                FDGV_Link.Rows(intRow).Cells(7).Value = gリンク情報(i).SJ_コンボ選択
-                FDGV_Link.Rows(intRow).Cells(8).Value = gリンク情報(i).SJ_確認済
+                FDGV_Link.Rows(intRow).Cells(G_DGV_NO).Value = intIndex
+                FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Value = gリンク情報(i).NAME
+                FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Value = gリンク情報(i).LINK
+                FDGV_Link.Rows(intRow).Cells(G_DGV_EXP).Value = gリンク情報(i).説明文
+                FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value = gリンク情報(i).区分
+                FDGV_Link.Rows(intRow).Cells(G_DGV_SJ_RB選択).Value = gリンク情報(i).SJ_RB選択
+                FDGV_Link.Rows(intRow).Cells(G_DGV_SJ_日付).Value = gリンク情報(i).SJ_日付
+                FDGV_Link.Rows(intRow).Cells(G_DGV_SJ_コンボ).Value = gリンク情報(i).SJ_コンボ選択
+                FDGV_Link.Rows(intRow).Cells(G_DGV_SJ_済).Value = gリンク情報(i).SJ_確認済
                 リンク情報色変更(intRow)
 
             End If
         Next
         FDGV_Link.Refresh()
         If FDGV_Link.SelectedRows.Count > 0 Then
-            FT_リンク説明.Text = CStr(FDGV_Link.Rows(FDGV_Link.SelectedRows.Item(0).Index).Cells(3).Value)
+            FT_リンク説明.Text = CStr(FDGV_Link.Rows(FDGV_Link.SelectedRows.Item(0).Index).Cells(G_DGV_EXP).Value)
         End If
         グリッド幅調整()
         Return True
@@ -58,23 +58,23 @@ lbl_Err:
     Private Sub リンク情報色変更(ByVal intRow As Integer)
         ' Cell 8 must hold a Boolean. An unconfirmed scheduled item colours the name and link
         ' cells whatever 区分 is.
-        If Not DirectCast(FDGV_Link.Rows(intRow).Cells(8).Value, Boolean) Then
-            FDGV_Link.Rows(intRow).Cells(1).Style.BackColor = G_COLOR_スケジュール残
-            FDGV_Link.Rows(intRow).Cells(2).Style.BackColor = G_COLOR_スケジュール残
+        If Not DirectCast(FDGV_Link.Rows(intRow).Cells(G_DGV_SJ_済).Value, Boolean) Then
+            FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor = G_COLOR_スケジュール残
+            FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor = G_COLOR_スケジュール残
         Else
-            Select Case FDGV_Link.Rows(intRow).Cells(4).Value
+            Select Case FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value
                 Case 0
-                    FDGV_Link.Rows(intRow).Cells(1).Style.BackColor = FDGV_Link.Rows(intRow).DefaultCellStyle.BackColor
-                    FDGV_Link.Rows(intRow).Cells(2).Style.BackColor = FDGV_Link.Rows(intRow).DefaultCellStyle.BackColor
+                    FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor = FDGV_Link.Rows(intRow).DefaultCellStyle.BackColor
+                    FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor = FDGV_Link.Rows(intRow).DefaultCellStyle.BackColor
                 Case Else
-                    FDGV_Link.Rows(intRow).Cells(1).Style.BackColor = リンク色取得(CStr(FDGV_Link.Rows(intRow).Cells(4).Value & ""))
-                    FDGV_Link.Rows(intRow).Cells(2).Style.BackColor = リンク色取得(CStr(FDGV_Link.Rows(intRow).Cells(4).Value & ""))
+                    FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor = リンク色取得(CStr(FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value & ""))
+                    FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor = リンク色取得(CStr(FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value & ""))
             End Select
         End If
         ' Selection colour is set to the background so that selecting a row does not hide the
         ' colour code.
-        FDGV_Link.Rows(intRow).Cells(1).Style.SelectionBackColor = FDGV_Link.Rows(intRow).Cells(1).Style.BackColor
-        FDGV_Link.Rows(intRow).Cells(2).Style.SelectionBackColor = FDGV_Link.Rows(intRow).Cells(2).Style.BackColor
+        FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.SelectionBackColor = FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor
+        FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.SelectionBackColor = FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor
     End Sub
 
     Private Function リンク情報追加(ByVal 内容 As _Cリンク情報) As Integer
@@ -85,17 +85,17 @@ lbl_Err:
 
         iAdd = FDGV_Link.RowCount - 1
         ' Cell 0 takes the combo text, and リンク情報の退避 only checks that it is not empty.
-        FDGV_Link.Rows(iAdd).Cells(0).Value = FCB_リンク一覧.Text
-        FDGV_Link.Rows(iAdd).Cells(1).Value = 内容.NAME
-        FDGV_Link.Rows(iAdd).Cells(2).Value = 内容.LINK
-        FDGV_Link.Rows(iAdd).Cells(3).Value = 内容.説明文
-        FDGV_Link.Rows(iAdd).Cells(4).Value = 内容.区分
-        FDGV_Link.Rows(iAdd).Cells(5).Value = 内容.SJ_RB選択
-        FDGV_Link.Rows(iAdd).Cells(6).Value = 内容.SJ_日付
-        FDGV_Link.Rows(iAdd).Cells(7).Value = 内容.SJ_コンボ選択
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_NO).Value = FCB_リンク一覧.Text
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_NAME).Value = 内容.NAME
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_LINK).Value = 内容.LINK
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_EXP).Value = 内容.説明文
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_KBN).Value = 内容.区分
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_SJ_RB選択).Value = 内容.SJ_RB選択
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_SJ_日付).Value = 内容.SJ_日付
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_SJ_コンボ).Value = 内容.SJ_コンボ選択
         ' Cell 8 must be set before colouring, because the colour step reads it as a Boolean. New
         ' links start as confirmed.
-        FDGV_Link.Rows(iAdd).Cells(8).Value = True
+        FDGV_Link.Rows(iAdd).Cells(G_DGV_SJ_済).Value = True
 
         リンク情報色変更(iAdd)
         FDGV_Link.Refresh()
@@ -158,7 +158,7 @@ lbl_Err:
 
         For i = 0 To FDGV_Link.RowCount - 1
             ' Rows whose category cell is empty are dropped.
-            If FDGV_Link.Rows(i).Cells(0).Value & "" <> "" Then
+            If FDGV_Link.Rows(i).Cells(G_DGV_NO).Value & "" <> "" Then
                 上位 = 上位 + 1
                 ReDim Preserve inta(上位)
                 inta(上位) = New _Cリンク情報
@@ -166,21 +166,21 @@ lbl_Err:
                 ia(上位) = intIndex * intItem + 上位
                 inta(上位).NO = 上位
                 inta(上位).Num = intIndex
-                inta(上位).NAME = CStr(FDGV_Link.Rows(i).Cells(1).Value & "")
-                inta(上位).LINK = CStr(FDGV_Link.Rows(i).Cells(2).Value & "")
-                inta(上位).説明文 = CStr(FDGV_Link.Rows(i).Cells(3).Value & "")
-                inta(上位).区分 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(4).Value & "")))
-                inta(上位).SJ_RB選択 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(5).Value & "")))
+                inta(上位).NAME = CStr(FDGV_Link.Rows(i).Cells(G_DGV_NAME).Value & "")
+                inta(上位).LINK = CStr(FDGV_Link.Rows(i).Cells(G_DGV_LINK).Value & "")
+                inta(上位).説明文 = CStr(FDGV_Link.Rows(i).Cells(G_DGV_EXP).Value & "")
+                inta(上位).区分 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(G_DGV_KBN).Value & "")))
+                inta(上位).SJ_RB選択 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(G_DGV_SJ_RB選択).Value & "")))
                 ' Dates are normalised to yyyy/MM/dd, and anything that is not a date is stored as
                 ' empty.
-                If IsDate(FDGV_Link.Rows(i).Cells(6).Value) Then
-                    日付 = Format(CDate(FDGV_Link.Rows(i).Cells(6).Value), "yyyy/MM/dd")
+                If IsDate(FDGV_Link.Rows(i).Cells(G_DGV_SJ_日付).Value) Then
+                    日付 = Format(CDate(FDGV_Link.Rows(i).Cells(G_DGV_SJ_日付).Value), "yyyy/MM/dd")
                 Else
                     日付 = ""
                 End If
                 inta(上位).SJ_日付 = 日付
-                inta(上位).SJ_コンボ選択 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(7).Value & "")))
-                inta(上位).SJ_確認済 = CBool(FDGV_Link.Rows(i).Cells(8).Value)
+                inta(上位).SJ_コンボ選択 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(G_DGV_SJ_コンボ).Value & "")))
+                inta(上位).SJ_確認済 = CBool(FDGV_Link.Rows(i).Cells(G_DGV_SJ_済).Value)
             End If
         Next
 
@@ -438,7 +438,7 @@ lbl_Err:
         For Each row As DataGridViewRow In FDGV_Link.Rows
             f残有 = False
             ' Stops at the first unconfirmed row. Every row's cell 8 must be a Boolean.
-            If Not DirectCast(row.Cells(8).Value, Boolean) Then
+            If Not DirectCast(row.Cells(G_DGV_SJ_済).Value, Boolean) Then
                 f残有 = True
                 Exit For
             End If
@@ -483,13 +483,13 @@ lbl_Err:
 
     Private Sub グリッド幅調整()
         If FCH_リンク表示.Checked Then
-            FDGV_Link.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
+            FDGV_Link.Columns(G_DGV_NAME).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             ' The link column takes the width left over by the auto-sized name column. When links
             ' are hidden, the name column fills the grid.
-            FDGV_Link.Columns(2).Width = FDGV_Link.Width - FDGV_Link.Columns(1).Width
+            FDGV_Link.Columns(G_DGV_LINK).Width = FDGV_Link.Width - FDGV_Link.Columns(G_DGV_NAME).Width
         Else
-            FDGV_Link.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-            FDGV_Link.Columns(1).Width = FDGV_Link.Width
+            FDGV_Link.Columns(G_DGV_NAME).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
+            FDGV_Link.Columns(G_DGV_NAME).Width = FDGV_Link.Width
         End If
     End Sub
 
@@ -502,7 +502,7 @@ lbl_Err:
         If FDGV_Link.SelectedRows.Count > 0 Then
             ' The link cell is passed to Process.Start, so it may be a URL, a document or a
             ' program path. On failure the handler restores the cursor.
-            strLink = CStr(FDGV_Link.Rows(FDGV_Link.SelectedCells(0).RowIndex).Cells(2).Value)
+            strLink = CStr(FDGV_Link.Rows(FDGV_Link.SelectedCells(0).RowIndex).Cells(G_DGV_LINK).Value)
             Me.Cursor = Cursors.WaitCursor
             Process.Start(strLink)
             Me.Cursor = Cursors.Default

@@ -74,16 +74,16 @@ Partial Public Class A_メイン
         ' the name at Idx2, 3 removes the group at Idx2, and 4 applies the order returned in
         ' gOコンボ順.
         rt = cmbWdt.g処理区分
-        If rt = 0 Then
+        If rt = G_処理区分_変更なし Then
 
         Else
             画面変更_ランチャ更新(False)
 
             Select Case rt
-                Case 1, 2, 3
+                Case G_処理区分_新規, G_処理区分_修正, G_処理区分_削除
                     e_text2 = cmbWdt.gコンボ名称
                     Select Case rt
-                        Case 1
+                        Case G_処理区分_新規
                             ' A lone empty entry is only a placeholder. It is overwritten instead
                             ' of appended to, so a blank name never sits beside real ones.
                             If FCB_リンク一覧.Items.Count = 1 And FCB_リンク一覧.Items(0).ToString = "" Then
@@ -96,11 +96,11 @@ Partial Public Class A_メイン
                                 FCB_リンク一覧.Items.Add(e_text2)
                             End If
                             FCB_リンク一覧.SelectedIndex = FCB_リンク一覧.Items.Count - 1
-                        Case 2
+                        Case G_処理区分_修正
                             gCMB編集中 = True
                             FCB_リンク一覧.Items(Idx2) = e_text2
                             gCMB編集中 = False
-                        Case 3
+                        Case G_処理区分_削除
                             ' Idx2 must still name the deleted group when リンク情報の退避 runs, so the
                             ' item is removed only after that call.
                             FDGV_Link.Rows.Clear()
@@ -124,7 +124,7 @@ Partial Public Class A_メイン
                             FCB_リンク一覧.SelectedIndex = 0
                     End Select
 
-                Case 4
+                Case G_処理区分_順番変更
 
                     リンク情報の退避(Idx2, -1)
 
@@ -457,16 +457,16 @@ L1:
         cmbWdt.ShowDialog()
         ms = cmbWdt.g処理区分
         ' 0 means the dialog made no change, so nothing is flagged and only the dialog is closed.
-        If ms = 0 Then
+        If ms = G_処理区分_変更なし Then
             GoTo L0
         End If
         画面変更_メモ更新(False)
 
         Select Case ms
-            Case 1, 2, 3
+            Case G_処理区分_新規, G_処理区分_修正, G_処理区分_削除
                 e_text = cmbWdt.gコンボ名称
                 Select Case ms
-                    Case 1
+                    Case G_処理区分_新規
                         If FCB_Mリンク一覧.Items.Count = 1 And FCB_Mリンク一覧.Items(0).ToString = "" Then
                             gCMB編集中 = True
                             FCB_Mリンク一覧.Items(Idx2) = e_text
@@ -475,11 +475,11 @@ L1:
                             FCB_Mリンク一覧.Items.Add(e_text)
                         End If
                         FCB_Mリンク一覧.SelectedIndex = FCB_Mリンク一覧.Items.Count - 1
-                    Case 2
+                    Case G_処理区分_修正
                         gCMB編集中 = True
                         FCB_Mリンク一覧.Items(Idx2) = e_text
                         gCMB編集中 = False
-                    Case 3
+                    Case G_処理区分_削除
                         メモの退避(Idx2)
                         gCMB編集中 = True
                         FCB_Mリンク一覧.Items.RemoveAt(Idx2)
@@ -501,7 +501,7 @@ L1:
                         gCmbMIndex = -1
                         FCB_Mリンク一覧.SelectedIndex = 0
                 End Select
-            Case 4
+            Case G_処理区分_順番変更
                 メモの退避(Idx2)
                 FCB_Mリンク一覧 = cmbWdt.cmbData
 
@@ -670,8 +670,8 @@ L1:
 
         ' Column 8 holds the seen flag. The first click on a row sets it, flags the links as
         ' changed and recolours the row. Clicks on the header row (index -1) are ignored.
-        If Not DirectCast(FDGV_Link.Rows(e.RowIndex).Cells(8).Value, Boolean) Then
-            FDGV_Link.Rows(e.RowIndex).Cells(8).Value = True
+        If Not DirectCast(FDGV_Link.Rows(e.RowIndex).Cells(G_DGV_SJ_済).Value, Boolean) Then
+            FDGV_Link.Rows(e.RowIndex).Cells(G_DGV_SJ_済).Value = True
             画面変更_ランチャ更新(False)
             リンク情報色変更(e.RowIndex)
         End If

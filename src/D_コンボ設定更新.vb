@@ -27,11 +27,11 @@ Public Class D_コンボ設定更新
         End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         If FRB_コンボ新規.Checked Then
-            g処理区分 = 1
+            g処理区分 = G_処理区分_新規
         ElseIf FRB_コンボ修正.Checked Then
-            g処理区分 = 2
+            g処理区分 = G_処理区分_修正
         ElseIf FRB_コンボ削除.Checked Then
-            g処理区分 = 3
+            g処理区分 = G_処理区分_削除
         End If
         gコンボ名称 = FT_コンボ名.Text
         ' Hidden, not closed, so the caller can still read the public fields.
@@ -41,7 +41,7 @@ Public Class D_コンボ設定更新
     'キャンセル
     Private Sub Cancel_Button_Click(sender As Object, e As EventArgs) Handles Cancel_Button.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        g処理区分 = 0
+        g処理区分 = G_処理区分_変更なし
         Me.Hide()
     End Sub
 
@@ -57,7 +57,7 @@ Public Class D_コンボ設定更新
 
     'ロードされたとき
     Private Sub D_コンボ設定_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        g処理区分 = 0
+        g処理区分 = G_処理区分_変更なし
         FT_コンボ名.Text = ""
         gStart = False
     End Sub
@@ -124,16 +124,16 @@ Public Class D_コンボ設定更新
         dfrm.ShowDialog()
         ' Only a nonzero result from the reorder dialog counts as a change; its result, combo and
         ' order pass back here and g処理区分 becomes 4.
-        If dfrm.g処理区分 <> 0 Then
+        If dfrm.g処理区分 <> G_処理区分_変更なし Then
             DialogResult = dfrm.DialogResult
             cmbData = dfrm.cmbData
             gOコンボ順 = dfrm.gOコンボ順
             gコンボ名称 = dfrm.gコンボ名称
-            g処理区分 = 4
+            g処理区分 = G_処理区分_順番変更
             gIOコンボIndex = dfrm.gIOコンボIndex
         Else
             DialogResult = dfrm.DialogResult
-            g処理区分 = 0
+            g処理区分 = G_処理区分_変更なし
         End If
         dfrm.Close()
     End Sub
