@@ -589,7 +589,7 @@ Err:
 
         ステータスIME設定()
 
-        Const WM_HOTKEY As Integer = CType(&H312, Integer)
+        Const WM_HOTKEY As Integer = &H312
         ' WParam carries the ID given at registration. From hidden or inactive, the form is shown
         ' on the hotkey's tab: hotkeyID opens 0, hotkeyID2 opens 1. When already active, pressing
         ' the hotkey of the tab on screen minimizes, and the other hotkey switches tabs.

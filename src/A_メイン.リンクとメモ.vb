@@ -67,8 +67,8 @@ lbl_Err:
                     FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor = FDGV_Link.Rows(intRow).DefaultCellStyle.BackColor
                     FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor = FDGV_Link.Rows(intRow).DefaultCellStyle.BackColor
                 Case Else
-                    FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor = リンク色取得(CStr(FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value & ""))
-                    FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor = リンク色取得(CStr(FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value & ""))
+                    FDGV_Link.Rows(intRow).Cells(G_DGV_NAME).Style.BackColor = リンク色取得(FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value & "")
+                    FDGV_Link.Rows(intRow).Cells(G_DGV_LINK).Style.BackColor = リンク色取得(FDGV_Link.Rows(intRow).Cells(G_DGV_KBN).Value & "")
             End Select
         End If
         ' Selection colour is set to the background so that selecting a row does not hide the
@@ -166,11 +166,11 @@ lbl_Err:
                 ia(上位) = intIndex * intItem + 上位
                 inta(上位).NO = 上位
                 inta(上位).Num = intIndex
-                inta(上位).NAME = CStr(FDGV_Link.Rows(i).Cells(G_DGV_NAME).Value & "")
-                inta(上位).LINK = CStr(FDGV_Link.Rows(i).Cells(G_DGV_LINK).Value & "")
-                inta(上位).説明文 = CStr(FDGV_Link.Rows(i).Cells(G_DGV_EXP).Value & "")
-                inta(上位).区分 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(G_DGV_KBN).Value & "")))
-                inta(上位).SJ_RB選択 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(G_DGV_SJ_RB選択).Value & "")))
+                inta(上位).NAME = FDGV_Link.Rows(i).Cells(G_DGV_NAME).Value & ""
+                inta(上位).LINK = FDGV_Link.Rows(i).Cells(G_DGV_LINK).Value & ""
+                inta(上位).説明文 = FDGV_Link.Rows(i).Cells(G_DGV_EXP).Value & ""
+                inta(上位).区分 = CInt(FBXStrToCur(FDGV_Link.Rows(i).Cells(G_DGV_KBN).Value & ""))
+                inta(上位).SJ_RB選択 = CInt(FBXStrToCur(FDGV_Link.Rows(i).Cells(G_DGV_SJ_RB選択).Value & ""))
                 ' Dates are normalised to yyyy/MM/dd, and anything that is not a date is stored as
                 ' empty.
                 If IsDate(FDGV_Link.Rows(i).Cells(G_DGV_SJ_日付).Value) Then
@@ -179,7 +179,7 @@ lbl_Err:
                     日付 = ""
                 End If
                 inta(上位).SJ_日付 = 日付
-                inta(上位).SJ_コンボ選択 = CInt(FBXStrToCur(CStr(FDGV_Link.Rows(i).Cells(G_DGV_SJ_コンボ).Value & "")))
+                inta(上位).SJ_コンボ選択 = CInt(FBXStrToCur(FDGV_Link.Rows(i).Cells(G_DGV_SJ_コンボ).Value & ""))
                 inta(上位).SJ_確認済 = CBool(FDGV_Link.Rows(i).Cells(G_DGV_SJ_済).Value)
             End If
         Next

@@ -28,12 +28,12 @@ Public Class B_リンク情報
         Me.Hide()
     End Sub
 
-    Private Sub B_LINK情報_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub B_リンク情報_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Escape goes through the Cancel handler, so G使用 ends up False.
         If e.KeyCode = Keys.Escape Then Call FBU_キャンセル_Click(Me.FBU_キャンセル, New System.EventArgs)
     End Sub
 
-    Private Sub B_LINK情報_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub B_リンク情報_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.FT_タイトル.Text = Me.Gリンク.NAME
         Me.FT_リンク.Text = Me.Gリンク.LINK
         Me.FT_説明.Text = M改行変換(Me.Gリンク.説明文, True)
@@ -176,13 +176,13 @@ L0:
         End If
     End Sub
 
-    Private Sub B_LINK情報_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
+    Private Sub B_リンク情報_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Or e.Data.GetDataPresent(GetType(System.String)) Then
             e.Effect = DragDropEffects.Copy
         End If
     End Sub
 
-    Private Sub B_LINK情報_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub B_リンク情報_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Dim xstrパス As String = ""
         '文字列としてドロップされたときのファイルの情報を取得する
         If e.Data.GetDataPresent(GetType(System.String)) Then

@@ -46,7 +46,7 @@ Public Class D_コンボ設定更新
     End Sub
 
     'アクティベートされたとき
-    Private Sub D_コンボ設定_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub D_コンボ設定更新_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         ' Activated fires whenever the dialog regains focus, so the reset to New happens only on
         ' the first activation after Load.
         If gStart = False Then
@@ -56,7 +56,7 @@ Public Class D_コンボ設定更新
     End Sub
 
     'ロードされたとき
-    Private Sub D_コンボ設定_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub D_コンボ設定更新_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         g処理区分 = G_処理区分_変更なし
         FT_コンボ名.Text = ""
         gStart = False

@@ -162,9 +162,7 @@ Public Class E_検索
         Catch ex As Exception
             ' Any error, such as an invalid pattern, ends the search with its message and keeps the
             ' rows found so far.
-            Dim msg As String
-            msg = ex.Message
-            MsgBox(msg, vbOKOnly, Me.Text)
+            MsgBox(ex.Message, vbOKOnly, Me.Text)
         End Try
 
     End Sub
