@@ -374,7 +374,6 @@ ErrPrc:
     ''' </summary>
     Private Function ホットキー名取得(blCtl As Boolean, blAlt As Boolean, blShift As Boolean, intCode As Integer) As String
         Dim RegKey As String = ""
-        Dim RegKey2 As String = ""
         If blCtl = True Then RegKey &= "Ctl"
         If blAlt = True Then
             If RegKey <> "" Then RegKey &= " + "
@@ -386,13 +385,12 @@ ErrPrc:
         End If
         Dim h As Keys = intCode
         If h.ToString = "" = False Then
-            If 65 <= intCode And intCode <= 90 Then '英字
+            If Keys.A <= intCode And intCode <= Keys.Z Then '英字
                 If RegKey <> "" Then RegKey &= " + "
                 RegKey &= h.ToString
             End If
         End If
-        RegKey2 = RegKey
-        Return RegKey2
+        Return RegKey
     End Function
     ''' <summary>
     ''' The height is taken from the status strip's Top, which assumes the tab control starts at the

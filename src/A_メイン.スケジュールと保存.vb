@@ -193,7 +193,7 @@ Partial Public Class A_メイン
             Dim strAdd As String = ""
             ' Flag 1 adds the previous month as "_yyyyMM", so a run in January gets December of
             ' the year before.
-            If iFlg = 1 Then strAdd = "_" & Format(DateAdd(DateInterval.Month, -1, Now), "yyyyMM")
+            If iFlg = SavePath.month Then strAdd = "_" & Format(DateAdd(DateInterval.Month, -1, Now), "yyyyMM")
             If gINI情報.AP_BACKUP_POS = C_設定.POS.EXE直下 Then
                 Return EXE直下_リンクバックアップ(strAdd)
             Else
@@ -209,7 +209,7 @@ Partial Public Class A_メイン
     Private ReadOnly Property GetメモバックアップPath(Optional ByVal iFlg As Integer = 0)
         Get
             Dim strAdd As String = ""
-            If iFlg = 1 Then strAdd = "_" & Format(DateAdd(DateInterval.Month, -1, Now), "yyyyMM")
+            If iFlg = SavePath.month Then strAdd = "_" & Format(DateAdd(DateInterval.Month, -1, Now), "yyyyMM")
             If gINI情報.AP_BACKUP_POS = C_設定.POS.EXE直下 Then
                 Return EXE直下_メモバックアップ(strAdd)
             Else

@@ -588,7 +588,7 @@ Partial Public Class A_メイン
                 ' Errors are skipped here so a failed backup copy does not stop the save. The copy
                 ' holds the file as it was before this write.
                 On Error Resume Next
-                InputPath1 = GetリンクバックアップPath(0)
+                InputPath1 = GetリンクバックアップPath(SavePath.now)
                 BackupFile = New System.IO.FileInfo(PPath)
                 If BackupFile.Exists Then
                     BackupFile.CopyTo(InputPath1, True)

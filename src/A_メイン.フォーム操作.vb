@@ -231,13 +231,13 @@ Partial Public Class A_メイン
             'ファイルがない場合上位をコピーする
             If gINI情報.AP_DATA_MONBAK Then
                 Dim oInfo, oInfoT As FileInfo
-                BAK_PATH = GetリンクバックアップPath(1)
+                BAK_PATH = GetリンクバックアップPath(SavePath.month)
                 oInfo = New FileInfo(sLinkPATH)
                 oInfoT = New FileInfo(BAK_PATH)
                 If oInfo.Exists = True And oInfoT.Exists = False Then
                     oInfo.CopyTo(BAK_PATH)
                 End If
-                BAK_PATH = GetメモバックアップPath(1)
+                BAK_PATH = GetメモバックアップPath(SavePath.month)
                 oInfo = New FileInfo(sMemoPATH)
                 oInfoT = New FileInfo(BAK_PATH)
                 If oInfo.Exists = True And oInfoT.Exists = False Then

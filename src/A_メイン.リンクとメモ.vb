@@ -394,7 +394,7 @@ lbl_Err:
 
                 ' Errors in the backup write are ignored so that the main file is still written.
                 On Error Resume Next
-                strBackup = CStr(GetメモバックアップPath(0))
+                strBackup = CStr(GetメモバックアップPath(SavePath.now))
                 intFile = CShort(FreeFile())
                 FileOpen(intFile, strBackup, OpenMode.Output)
                 PrintLine(intFile, strData)
