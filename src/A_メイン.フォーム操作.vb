@@ -93,7 +93,7 @@ Partial Public Class A_メイン
                 End Try
                 If bbb = False Then
                     If blShot = True Then
-                        sErrMsg = "UAC(ユーザーアカウント制御)により、EXE直下の指定は動作しません。" & vbNewLine & "EXE直下の設定で実行したい場合、""「Program Files」以外に置く""，""UACを切る""，""管理者としてアプリケーションを起動する""などの対応を行ってください。"
+                        sErrMsg = ERR_003
                         sErrMsg = sErrMsg & vbNewLine & vbNewLine & "設定を自動保存せずにアプリケーションを終了しますか？" & vbNewLine & "続行する場合はUACの対策を行うか、EXE直下にしないよう設定に注意してください。"
                         ' End stops the process at once. FormClosing never runs, so nothing is
                         ' saved, as the message says.
@@ -102,7 +102,7 @@ Partial Public Class A_メイン
                             End
                         End If
                     Else
-                        sErrMsg = "セキュリティ設定あるいはUAC(ユーザーアカウント制御)により、指定されたフォルダは利用できません。" & vbNewLine & "UACが原因の場合は""プログラムフォルダ以外する""，""UACを切る""，""管理者としてアプリケーションを起動する""などの対応を行ってください。"
+                        sErrMsg = ERR_004
                         MsgBox(sErrMsg, vbOKOnly, Me.Text)
                     End If
                 End If
@@ -114,7 +114,7 @@ Partial Public Class A_メイン
             ' The read check applies only to an INI in the EXE folder. The write check below
             ' applies to either location.
             If gINI情報.AP_INI_POS = C_設定.POS.EXE直下 And fs2.CanRead = False Then
-                sErrMsg = "iniファイルは読み込みできません。セキュリティ設定を変更して再実行してください。"
+                sErrMsg = ERR_001
                 gErr = True
                 TSSL_Err.Text = sErrMsg
                 MsgBox(sErrMsg, vbOKOnly, Me.Text)
@@ -123,7 +123,7 @@ Partial Public Class A_メイン
             End If
 
             If fs2.CanWrite = False Then
-                sErrMsg = "iniファイルは書き込みできません。セキュリティ設定を変更して再実行してください。"
+                sErrMsg = ERR_002
                 gErr = True
                 TSSL_Err.Text = sErrMsg
                 MsgBox(sErrMsg, vbOKOnly, Me.Text)

@@ -97,8 +97,7 @@ Public Class C_設定
                 ' Any probe failure leaves blStream False, so this message replaces the exception
                 ' text stored in ErrMsg.
                 If (blStream = False) Then
-                    ErrMsg = "UAC(ユーザーアカウント制御)により、EXE直下の指定は動作しません。" & vbCrLf & _
-                        "EXE直下の設定で実行したい場合、""「Program Files」以外に置く""，""UACを切る""，""管理者としてアプリケーションを起動する""などの対応を行ってください。"
+                    ErrMsg = ERR_003
                     Exit Function
                 End If
             End If
@@ -131,8 +130,7 @@ Public Class C_設定
                     ErrMsg = ex.Message
                 End Try
                 If (blStream = False) Then
-                    ErrMsg = "UAC(ユーザーアカウント制御)により、EXE直下の指定は動作しません。" & vbCrLf & _
-                        "EXE直下の設定で実行したい場合、""「Program Files」以外に置く""，""UACを切る""，""管理者としてアプリケーションを起動する""などの対応を行ってください。"
+                    ErrMsg = ERR_003
                     Exit Function
                 End If
             End If
@@ -164,8 +162,7 @@ Public Class C_設定
                     ErrMsg = ex.Message
                 End Try
                 If (blStream = False) Then
-                    ErrMsg = "UAC(ユーザーアカウント制御)により、EXE直下の指定は動作しません。" & vbCrLf & _
-                        "EXE直下の設定で実行したい場合、""「Program Files」以外に置く""，""UACを切る""，""管理者としてアプリケーションを起動する""などの対応を行ってください。"
+                    ErrMsg = ERR_003
                     Exit Function
                 End If
             End If
@@ -201,8 +198,7 @@ Public Class C_設定
                     ErrMsg = ex.Message
                 End Try
                 If (blStream = False) Then
-                    ErrMsg = "セキュリティ設定あるいはUAC(ユーザーアカウント制御)により、指定されたフォルダは利用できません。" & vbCrLf & _
-                        "UACが原因の場合は""プログラムフォルダ以外する""，""UACを切る""，""管理者としてアプリケーションを起動する""などの対応を行ってください。"
+                    ErrMsg = ERR_004
                     Exit Function
                 End If
             End If

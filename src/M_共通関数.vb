@@ -52,7 +52,7 @@ Module M_共通関数
 		For idx = 0 To cmbCnt
 			'--- ７.２ できるかぎり文字ベースの比較を行なう
 			strTxt = ctl.Items(idx)
-			strBuf = FBXInStr(ctl.Items(idx), "：")
+			strBuf = FBXInStr(ctl.Items(idx), G_COMBO_SEPA)
 
 			' Only the trimmed text before "：" is compared. An entry without "：" is compared as a
 			' whole, and the first match wins.
@@ -166,7 +166,7 @@ ErrorHandler:
             Exit Function
         End If
 
-		pos1 = InStr(srtText, "：")
+		pos1 = InStr(srtText, G_COMBO_SEPA)
 		If pos1 = 0 Then
 			Exit Function
 		End If
@@ -195,7 +195,7 @@ ErrorHandler:
             Exit Function
         End If
 
-		pos1 = InStr(srtText, "：")
+		pos1 = InStr(srtText, G_COMBO_SEPA)
 		If pos1 = 0 Then
 			Exit Function
 		End If
@@ -423,9 +423,9 @@ ErrorHandler:
         Dim ret As String
 
         If bol戻し Then
-            ret = Replace(value, "<<改行>>", vbCrLf)
+            ret = Replace(value, G_置換対象_改行, vbCrLf)
         Else
-            ret = Replace(value, vbCrLf, "<<改行>>")
+            ret = Replace(value, vbCrLf, G_置換対象_改行)
         End If
 
         M改行変換 = ret
